@@ -1,0 +1,121 @@
+Imports System.Text.RegularExpressions
+
+Public Class Configurazione
+
+    Public dsweb As New DataSet
+
+#Region "Tasti funzione"
+
+    Private Sub TraduciForm()
+        Me.Text = Globali.Tag("ID_MSGIMCF001")
+        btnDefault.Text = Globali.Tag("ID_MSGIMCF002")
+        btnAnnulla.Text = Globali.Tag("ID_MSGIMCF003")
+        btnSalva.Text = Globali.Tag("ID_MSGIMCF004")
+        lblRh1.Text = Globali.Tag("ID_MSGIMCF005")
+        lblRh2.Text = Globali.Tag("ID_MSGIMCF006")
+        lblRh3.Text = Globali.Tag("ID_MSGIMCF007")
+        lblRh4.Text = Globali.Tag("ID_MSGIMCF008")
+        lblCw1.Text = Globali.Tag("ID_MSGIMCF009")
+        lblCw2.Text = Globali.Tag("ID_MSGIMCF010")
+        lblCw3.Text = Globali.Tag("ID_MSGIMCF011")
+        lblCw4.Text = Globali.Tag("ID_MSGIMCF012")
+        lblShowKeyBoard.Text = Globali.Tag("ID_MSGIMCF013")
+        lblLogLevel.Text = Globali.Tag("ID_MSGIMCF014")
+        lblGalteroUrl.Text = Globali.Tag("ID_MSGIMCF015")
+    End Sub
+
+    Private Sub Configurazione_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.BackColor = ControlBackColor
+        Me.Font = ControlFont
+        TraduciForm()
+        dsweb.Tables.Add("WebCam")
+        dsweb.Tables(0).Columns.Add("Label")
+        dsweb.Tables(0).Columns.Add("Url")
+        dsweb.Tables(0).Columns.Add("CamType")
+        dsweb.Tables(0).Columns.Add("ipport")
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAnnulla.Click
+        Me.Close()
+    End Sub
+
+    Private Sub SalvaParametri()
+        DBHost = txtDBHost.Text
+        DBName = txtDBName.Text
+        DBUser = txtDBUser.Text
+        DBPassword = txtDBPassword.Text
+        galteroUrl = txtGalteroUrl.Text
+        ' Layout values are copied as typed, with no numeric check.
+        layoutR1 = txtLayoutR1.Text
+        layoutR2 = txtLayoutR2.Text
+        layoutR3 = txtLayoutR3.Text
+        layoutR4 = txtLayoutR4.Text
+        layoutCol1 = txtLayoutCol1.Text
+        layoutCol2 = txtLayoutCol2.Text
+        layoutCol3 = txtLayoutCol3.Text
+        layoutCol4 = txtLayoutCol4.Text
+        ' Stored as a position in the combo list, so reordering its items changes the saved
+        ' meaning. It is -1 if nothing is selected.
+        logLevel = cmbLogLevel.SelectedIndex
+        DirGaltero = ""
+        If chkkeyboard.Checked = True Then
+            showKeyboard = "1"
+        Else
+            showKeyboard = ""
+        End If
+
+        ' Runs only after every global above is assigned, so all of them are saved together.
+        SaveParametri(Reg_Root)
+        MsgBox(Globali.Tag("ID_MSGIMCF016"))
+    End Sub
+
+    Private Sub SetDefault()
+        ' Choosing No leaves every field untouched. Defaults only fill the controls and are stored
+        ' only when Salva is pressed.
+        If MsgBox(Globali.Tag("ID_MSGIMCF017"), MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.No Then Exit Sub
+        txtDBHost.Text = ".\sqlexpress"
+        txtDBName.Text = "Galtero"
+        txtDBUser.Text = "sa"
+        txtDBPassword.Text = "YOUR_DB_PASSWORD"
+        txtGalteroUrl.Text = "http://localhost/galtero"
+        ' Default row heights sum to 100 (12+4+73+11), as do the column widths (2+69+27+2).
+        txtLayoutR1.Text = "12"
+        txtLayoutR2.Text = "4"
+        txtLayoutR3.Text = "73"
+        txtLayoutR4.Text = "11"
+        txtLayoutCol1.Text = "2"
+        txtLayoutCol2.Text = "69"
+        txtLayoutCol3.Text = "27"
+        txtLayoutCol4.Text = "2"
+        ' The string "0" is converted to index 0, which is "Error" in the list order Error, Event,
+        ' Info, Debug.
+        cmbLogLevel.SelectedIndex = "0"
+        chkkeyboard.Checked = False
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDefault.Click
+        SetDefault()
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSalva.Click
+        SalvaParametri()
+        Me.Close()
+    End Sub
+
+    Function IsValidIP(ByVal Data As String) As Boolean
+        If Trim(Data) = "" Then Return False
+        Dim IsValid As Regex
+        Dim IsMatch As Match
+        ' Any four dot-separated digit runs match, e.g. 999.0.0.1. Blank input returns False.
+        IsValid = New Regex("^[0-9]+\.[0-9]+\.[0-9]+\.[0-9]+$")
+        IsMatch = IsValid.Match(Data)
+        If IsMatch.Success = True Then
+            Return True
+        Else
+            Return False
+        End If
+    End Function
+
+#End Region
+
+End Class
