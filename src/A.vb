@@ -6,6 +6,13 @@ Imports System.Data.OleDb
 ''' </summary>
 Friend Class TapparellaConAlzoAbbasso
     Inherits ZenleLin.Tapparella
+    Public Sub New(ByVal Tags As String)
+        MyBase.New(Tags)
+        showGruppoTipo = False
+        Label1.Text = dic("ID_MSGTAP0008")
+        Label2.Text = dic("ID_MSGTAP0009")
+        Text = dic("ID_MSGTAP0010")
+    End Sub
     Protected Overrides Sub CaricaTags()
         Dim sqlstring, valore As String
         TD = New ZenleLin.TagDescription
@@ -14,7 +21,7 @@ Friend Class TapparellaConAlzoAbbasso
         Dim typesALL As Object = "('DO','DI','AO','AI','BTLUCI','BTLUCIAMB','BTLUCIGR','DIMMER','DIMMER DFDM/DFDI','DIMMER DFDV','DO (DIMMER DFDV)','DV', 'EL DIMMER','EL GRUPPO','HELVAR GROUP','KNXDIMMER','KNXLUCE','KNXLUCEGR','ONOFF BITAG','PULSE','TZONA','WDB DIMMER','WDB GRUPPO')"
         Dim typesOUT As Object = "('DO','AO','BTLUCI','BTLUCIAMB','BTLUCIGR','DIMMER','DIMMER DFDM/DFDI','DIMMER DFDV','DO (DIMMER DFDV)','DV', 'EL DIMMER','EL GRUPPO','HELVAR GROUP','KNXDIMMER','KNXLUCE','KNXLUCEGR','ONOFF BITAG','PULSE','TZONA','WDB DIMMER','WDB GRUPPO')"
         sqlstring = "select tbl_tags.* from tbl_tags left join tbl_devices on tbl_tags.id_device=tbl_devices.id left join tbl_driverdesc on tbl_devices.driverid=tbl_driverdesc.id where type in " & typesALL & " "
-        AccessDB.readQuery(sqlstring, ds)
+        cu.readQuery(sqlstring, ds)
         For Each dr As DataRow In ds.Tables(0).Rows
             cmbSale.Items.Add(TD.TagDescriptionByID(dr("id")))
         Next
@@ -23,7 +30,7 @@ Friend Class TapparellaConAlzoAbbasso
         ds.Tables.Clear()
 
         sqlstring = "select tbl_tags.* from tbl_tags left join tbl_devices on tbl_tags.id_device=tbl_devices.id left join tbl_driverdesc on tbl_devices.driverid=tbl_driverdesc.id where type IN " & typesOUT & " "
-        AccessDB.readQuery(sqlstring, ds)
+        cu.readQuery(sqlstring, ds)
         For Each dr As DataRow In ds.Tables(0).Rows
             cmbScende.Items.Add(TD.TagDescriptionByID(dr("id")))
         Next
@@ -96,19 +103,24 @@ End Class
 
 Friend Class TapparellaSemplice
     Inherits ZenleLin.Tapparella
+    Public Sub New(ByVal Tags As String)
+        MyBase.New(Tags)
+        showGruppoTipo = False
+        Text = dic("ID_MSGTAP0011")
+    End Sub
     Protected Overrides Sub CaricaTags()
         Dim sqlstring, valore As String
         TD = New ZenleLin.TagDescription
         ' Both combos list only 'AO' points; this class saves under the keys SOR and COM.
         sqlstring = "select tbl_tags.* from tbl_tags left join tbl_devices on tbl_tags.id_device=tbl_devices.id left join tbl_driverdesc on tbl_devices.driverid=tbl_driverdesc.id where type='AO' "
-        AccessDB.readQuery(sqlstring, ds)
+        cu.readQuery(sqlstring, ds)
         For Each dr As DataRow In ds.Tables(0).Rows
             cmbSale.Items.Add(TD.TagDescriptionByID(dr("id")))
         Next
         ds.Tables.Clear()
 
         sqlstring = "select tbl_tags.* from tbl_tags left join tbl_devices on tbl_tags.id_device=tbl_devices.id left join tbl_driverdesc on tbl_devices.driverid=tbl_driverdesc.id where type='AO' "
-        AccessDB.readQuery(sqlstring, ds)
+        cu.readQuery(sqlstring, ds)
         For Each dr As DataRow In ds.Tables(0).Rows
             cmbScende.Items.Add(TD.TagDescriptionByID(dr("id")))
         Next
@@ -166,7 +178,7 @@ Friend Class TapparellaSemplice
             errore = True
         End If
         If errore Then
-            MsgBox(GetParam("ID_MSGTAP0002"), vbCritical)
+            MsgBox(dic("ID_MSGTAP0002"), vbCritical)
         Else
             Tags = "SOR:" + TD.TagIDByDescription(cmbSale.Text) + ";"
             Tags = Tags + "COM:" + TD.TagIDByDescription(cmbScende.Text) + ";"

@@ -10,7 +10,7 @@ Public Class Ambienti
     Private iddettaglio As Integer = 0
     Private m_Punti(,) As String = New String(5, 0) {}
     Private MaxNumeroAmbienti As Integer = Globale.MaxAmbienti
-    Private MaxControlliPerAmbiente As Integer = Globale.MaxControlliAmbiente
+    Private MaxControlliPerAmbiente As Integer = Globale.MaxElementiPerAmbiente
     Private dspunti As DataSet = New DataSet
     Private LoadingData As Boolean = False
     Private dsTipiAmbiente As DataSet = New DataSet     'contiene i tipi di ambiente presensta nella tabella tipiambiente del db di configurazione
@@ -80,11 +80,11 @@ Public Class Ambienti
 
     Private Function RigaVuotaDettaglio(ByVal riga As Integer) As Boolean
         With GDettaglio.ActiveSheet
-            If .Cells(riga, AmbientiCol.IDAmbiente).Text <> "" Then Return False
-            If .Cells(riga, AmbientiCol.Nome).Text <> "" Then Return False
-            If .Cells(riga, AmbientiCol.Posizione).Text <> "" Then Return False
-            If .Cells(riga, AmbientiCol.Scenari).Text <> "" Then Return False
-            If .Cells(riga, AmbientiCol.NascondiWeb).Text <> "" Then Return False
+            If .Cells(riga, PuntiCol.IDcontrollo).Text <> "" Then Return False
+            If .Cells(riga, PuntiCol.Nome).Text <> "" Then Return False
+            If .Cells(riga, PuntiCol.Posizione).Text <> "" Then Return False
+            If .Cells(riga, PuntiCol.FlagScenari).Text <> "" Then Return False
+            If .Cells(riga, PuntiCol.NascondiWeb).Text <> "" Then Return False
         End With
         Return True
     End Function
@@ -243,7 +243,7 @@ Public Class Ambienti
 
     Private Sub Ambienti_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If DatiModificati Then
-            If MsgBox(Globale.Traduci("ID_MSGAMB0026"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, Globale.TitoloApplicazione) = MsgBoxResult.No Then
+            If MsgBox(Globale.Traduci("ID_MSGAMB0026"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.No Then
                 e.Cancel = True
             End If
         End If
@@ -264,7 +264,7 @@ Public Class Ambienti
     Private Sub Ambienti_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Globale.WorkerReset()
         AddHandler Globale.BackWorker.DoWork, AddressOf CaricaDatiForm
-        Globale.WaitStart(Globale.Traduci(""), "")
+        Globale.WaitStart(Globale.Traduci(""), "", True)
     End Sub
 
 
@@ -547,13 +547,13 @@ Public Class Ambienti
                         AggiornaMatrice(e.Row, PuntiCol.ElencoTags)
                     End If
                 Case "ONOFF BITAG"
-                    Dim F As New OnOffBiTag(GDettaglio.ActiveSheet.Cells(e.Row, PuntiCol.ElencoTags).Text)
+                    Dim F As New TapparellaConAlzoAbbasso(GDettaglio.ActiveSheet.Cells(e.Row, PuntiCol.ElencoTags).Text)
                     If F.ShowDialog = Windows.Forms.DialogResult.OK Then
                         GDettaglio.ActiveSheet.Cells(e.Row, PuntiCol.ElencoTags).Text = F.Tags
                         AggiornaMatrice(e.Row, PuntiCol.ElencoTags)
                     End If
                 Case "IRRIGAZIONE"
-                    Dim F As New Irrigazione(GDettaglio.ActiveSheet.Cells(e.Row, PuntiCol.ElencoTags).Text)
+                    Dim F As New TapparellaSemplice(GDettaglio.ActiveSheet.Cells(e.Row, PuntiCol.ElencoTags).Text)
                     If F.ShowDialog = Windows.Forms.DialogResult.OK Then
                         GDettaglio.ActiveSheet.Cells(e.Row, PuntiCol.ElencoTags).Text = F.Tags
                         AggiornaMatrice(e.Row, PuntiCol.ElencoTags)
@@ -591,7 +591,7 @@ Public Class Ambienti
                 Case "WEBLINK"
                     Dim F As New MyInputBox(Globale.Traduci("ID_MSGAMB0030"), Globale.Traduci("ID_MSGAMB0033"), GDettaglio.ActiveSheet.Cells(e.Row, PuntiCol.Tag).Text)
                     If F.ShowDialog = Windows.Forms.DialogResult.OK Then
-                        If Globale.UrlValido(F.Valore) Then
+                        If Globale.IsUrl(F.Valore) Then
                             GDettaglio.ActiveSheet.Cells(e.Row, PuntiCol.Tag).Text = F.Valore
                             AggiornaMatrice(e.Row, PuntiCol.Tag)
                         Else
@@ -835,7 +835,7 @@ Public Class Ambienti
         Dim tipoact As Integer = 0
         tipo = 0
         Try
-            tipo = Globale.Nvl(GDettaglio.ActiveSheet.Cells(Riga, PuntiCol.Controllo).Value, -1)
+            tipo = If(GDettaglio.ActiveSheet.Cells(Riga, PuntiCol.Controllo).Value, -1)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -871,7 +871,7 @@ Public Class Ambienti
             End If
             Qry = Qry & " union "
             Qry = Qry & "select distinct tc.* from TBL_TIPICOMANDO tc "
-            Qry = Qry & "inner join TBL_CONTROLLOTAGCOMANDO ctc on ctc.TIPOCOMANDO=ctc.ID "
+            Qry = Qry & "inner join TBL_CONTROLLOTAGCOMANDO ctc on ctc.TIPOCOMANDO=tc.ID "
             Qry = Qry & "where tc.ID IN(6,10,30,11,15,25,58,59,84) AND tc.ID in (select tipocomando from Tbl_ControlloTagComando where tipocontrollo='" & IdTipoControllo & "') "
 
             If htQueryTmp.Contains(Qry) Then
@@ -930,7 +930,7 @@ Public Class Ambienti
 
             Dim v As New GeneralCellType
             Dim img As Image
-            img = Image.FromFile(Globale.PercorsiIcone(dsTipiAmbiente.Tables(0).Rows(GAmbienti.ActiveSheet.Cells(Riga, AmbientiCol.TipoAmbiente).Value).Item("iconadefault")))
+            img = Image.FromFile(Globale.ListaPics(dsTipiAmbiente.Tables(0).Rows(GAmbienti.ActiveSheet.Cells(Riga, AmbientiCol.TipoAmbiente).Value).Item("iconadefault")))
             ILAmbienti.Images.Clear()
             ILAmbienti.Images.Add(img)
             img = ILAmbienti.Images(0)
@@ -973,10 +973,10 @@ Public Class Ambienti
     Private Sub AggiornaIconePunti(ByVal riga As Integer)
         Try
 
-            If Globale.Nvl(GDettaglio.ActiveSheet.Cells(riga, 2).Value, -1) >= 0 Then
+            If If(GDettaglio.ActiveSheet.Cells(riga, 2).Value, -1) >= 0 Then
                 Dim v As New GeneralCellType
                 Dim img As Image
-                img = Image.FromFile(Globale.PercorsiIcone(dsTipiControllo.Tables(0).Rows(GDettaglio.ActiveSheet.Cells(riga, 2).Value).Item("icona")))
+                img = Image.FromFile(Globale.ListaPics(dsTipiControllo.Tables(0).Rows(GDettaglio.ActiveSheet.Cells(riga, 2).Value).Item("icona")))
                 ILPunti.Images.Clear()
                 ILPunti.Images.Add(img)
                 img = ILPunti.Images(0)
@@ -992,11 +992,11 @@ Public Class Ambienti
                     Dim posx As Integer
                     For i = 0 To GDettaglio.ActiveSheet.RowCount - 1
                         If i <> riga Then
-                            posx = GDettaglio.ActiveSheet.Cells(i, AmbientiCol.Posizione).Value
+                            posx = GDettaglio.ActiveSheet.Cells(i, PuntiCol.Posizione).Value
                             If posx > maxPos Then maxPos = posx
                         End If
                     Next
-                    GDettaglio.ActiveSheet.Cells(riga, AmbientiCol.Posizione).Text = maxPos + 1
+                    GDettaglio.ActiveSheet.Cells(riga, PuntiCol.Posizione).Text = maxPos + 1
                 End If
             End If
 
@@ -1052,9 +1052,9 @@ Public Class Ambienti
                     End Try
                     _nomicolonne.Add(New ColonnaDb("Tag", _valoretag))
                     _nomicolonne.Add(New ColonnaDb("IDAmbiente", IDMenu))
-                    _nomicolonne.Add(New ColonnaDb("Icona", Integer.Parse(Globale.Nvl(.Rows(i).Item("Icona"), 1))))
+                    _nomicolonne.Add(New ColonnaDb("Icona", Integer.Parse(Globale.NullToString(.Rows(i).Item("Icona"), 1))))
                     Dim i2 As Integer = 1
-                    Dim s As String = Globale.Nvl(.Rows(i).Item("Icona"), 1)
+                    Dim s As String = Globale.NullToString(.Rows(i).Item("Icona"), 1)
                     If htIcons.ContainsKey(s) Then
                         i2 = CInt(htIcons.Item(s))
                     End If
@@ -1186,7 +1186,7 @@ Public Class Ambienti
         For i = 0 To GAmbienti.ActiveSheet.Rows.Count - 1
             For k = i + 1 To GAmbienti.ActiveSheet.Rows.Count - 1
                 If (Trim(GAmbienti.ActiveSheet.Cells(i, AmbientiCol.IDAmbiente).Text) <> "" And Trim(GAmbienti.ActiveSheet.Cells(k, AmbientiCol.IDAmbiente).Text) <> "") AndAlso Trim(GAmbienti.ActiveSheet.Cells(i, AmbientiCol.IDAmbiente).Text) = Trim(GAmbienti.ActiveSheet.Cells(k, AmbientiCol.IDAmbiente).Text) Then
-                    Globale.WaitError(Globale.Traduci("ID_MSGAMB0007"))
+                    Globale.WaitError(Globale.Traduci("ID_MSGAMB0007", i + 1, k + 1))
                     Return False
                 End If
             Next
@@ -1198,7 +1198,7 @@ Public Class Ambienti
         For i = 0 To GAmbienti.ActiveSheet.Rows.Count - 1
             If Not RigaVuota(i) Then
                 tabdeta = "T" & GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Contatore).Text
-                If dspunti.Tables(tabdeta).Rows.Count > Globale.MaxControlliAmbiente Then
+                If dspunti.Tables(tabdeta).Rows.Count > Globale.MaxElementiPerAmbiente Then
                     MsgBox(Globale.Traduci("ID_MSGAMB0061", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text), MsgBoxStyle.Critical)
                 End If
 
@@ -1219,13 +1219,13 @@ Public Class Ambienti
                                     dummy = ""
                                     If Not IsDBNull(.Item("Nome")) Then dummy = CStr(.Item("Nome"))
                                     If dummy = "" Then
-                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0009", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
+                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0010", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
                                         Return False
                                     End If
                                     dummy = ""
                                     If Not IsDBNull(.Item("Posizione")) Then dummy = CStr(.Item("Posizione"))
                                     If dummy = "" Then
-                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0009", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
+                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0011", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
                                         Return False
                                     End If
 
@@ -1240,7 +1240,7 @@ Public Class Ambienti
                                     End If
 
                                     If dummy = "" Then
-                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0012", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
+                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0012", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text, k + 1))
                                         Return False
                                     End If
 
@@ -1249,13 +1249,13 @@ Public Class Ambienti
                                     dummy2 = ""
                                     If Not IsDBNull(.Item("Nome")) Then dummy2 = CStr(.Item("Nome"))
                                     If dummy2 = "" Then
-                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0013", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
+                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0013", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text, k + 1))
                                         Return False
                                     End If
                                     dummy2 = ""
                                     If Not IsDBNull(.Item("Posizione")) Then dummy2 = CStr(.Item("Posizione"))
                                     If dummy2 = "" Then
-                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0014", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
+                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0014", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text, k + 1))
                                         Return False
                                     End If
 
@@ -1264,7 +1264,7 @@ Public Class Ambienti
                                         dummy2 = ""
                                         If Not IsDBNull(.Item("Tag")) Then dummy2 = CStr(.Item("Tag"))
                                         If dummy2 = "" Then
-                                            Globale.WaitError(Globale.Traduci("ID_MSGAMB0015", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
+                                            Globale.WaitError(Globale.Traduci("ID_MSGAMB0015", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text, k + 1))
                                             Return False
                                         End If
                                     Else
@@ -1272,7 +1272,7 @@ Public Class Ambienti
                                         If Not IsDBNull(.Item("ElencoTags")) Then dummy2 = .Item("ElencoTags")
 
                                         If dummy2 = "" Then
-                                            Globale.WaitError(Globale.Traduci("ID_MSGAMB0016", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
+                                            Globale.WaitError(Globale.Traduci("ID_MSGAMB0016", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text, k + 1))
                                             Return False
                                         End If
                                     End If
@@ -1280,7 +1280,7 @@ Public Class Ambienti
                                     dummy2 = ""
                                     If Not IsDBNull(.Item("TipoElemento")) Then dummy2 = CStr(.Item("TipoElemento"))
                                     If dummy2 = "" Then
-                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0017", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text))
+                                        Globale.WaitError(Globale.Traduci("ID_MSGAMB0017", GAmbienti.ActiveSheet.Cells(i, AmbientiCol.Nome).Text, k + 1))
                                         Return False
                                     End If
 
@@ -1525,7 +1525,7 @@ Public Class Ambienti
 
         Dim i As Integer
         GAmbienti.ActiveSheet.Columns(AmbientiCol.IDAmbiente).Visible = False
-        Dim lingua As Integer = Convert.ToInt32(Globale.LeggiConfig("Lang", "1"))
+        Dim lingua As Integer = Convert.ToInt32(Globale.LeggiParametro("Lang", "1"))
 
         iddettaglio = 0
         Dim dsLoc As DataSet

@@ -36,6 +36,8 @@ Module AppSettings
 
     Public Control_ShowLabel As String = "0"
 
+    Public DirGaltero As String = ""
+
     ''' <summary>
     ''' Writes one row of table "Configurazione" and does nothing if the folder is missing.
     ''' OpenDoorTagId and Control_ShowLabel have no column here, so a save leaves them out of the

@@ -1,3 +1,4 @@
+Imports Gestione_Progetto = ZenleLin.Modulo
 ''' <summary>
 ''' Dialog that edits a semicolon-separated list of KEY:tag entries. The caller passes the saved
 ''' list to the constructor and reads Tags back after DialogResult.OK.
@@ -7,8 +8,8 @@ Public Class BTEnergia
     Public Tags As String
     Private Sub BTEnergia_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CaricaTags()
-        Me.BackColor = Gestione_Progetto.ConfigBackColor
-        Me.Font = Gestione_Progetto.ConfigFont
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
     End Sub
     Private Sub CaricaTags()
         Dim query As String
@@ -31,7 +32,7 @@ Public Class BTEnergia
         Call CmbCorrente.Items.Clear()
         Call CmbPotenza.Items.Clear()
         Call CmbEnergia.Items.Clear()
-        Call Gestione_Progetto.DMF.readQuery(query, ds)
+        Call cu.readQuery(query, ds)
         For Each dr As DataRow In ds.Tables(0).Rows
             ' The TYPE match ignores case. Rows with any other type are skipped.
             Select Case UCase(dr("TYPE"))

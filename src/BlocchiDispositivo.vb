@@ -19,8 +19,8 @@ Public Class BlocchiDispositivo
         lblDevice.Text = Me.DeviceName
 
         'applico il tema 
-        Me.BackColor = mdlPrincipale.FormBackColor
-        Me.Font = mdlPrincipale.FormFont
+        Me.BackColor = mdlPrincipale.ColoreDefault
+        Me.Font = mdlPrincipale.FontDefault
         'carico i dati
         CaricaDati()
 
@@ -127,7 +127,7 @@ Public Class BlocchiDispositivo
                 Query &= "'" & Replace(Me.Deviceid, "'", "''") & "'"
                 Query &= ",'" & Replace(griglia.ActiveSheet.Cells(r, Ecol.SlaveID).Text, "'", "''") & "'"
                 Query &= ",'" & Replace(griglia.ActiveSheet.Cells(r, Ecol.Type).Text, "'", "''") & "'"
-                Query &= ",'" & mdlPrincipale.MySqlString(griglia.ActiveSheet.Cells(r, Ecol.StartAddress).Text) & "'"
+                Query &= ",'" & mdlPrincipale.FormattaStringaSql(griglia.ActiveSheet.Cells(r, Ecol.StartAddress).Text) & "'"
                 Query &= ",'" & Replace(griglia.ActiveSheet.Cells(r, Ecol.BlockSIze).Text, "'", "''") & "'"
 
                 Query &= ")"
@@ -148,7 +148,7 @@ continua:
             If IsNothing(griglia.ActiveSheet.Cells(r, Ecol.SlaveID)) Or IsNothing(griglia.ActiveSheet.Cells(r, Ecol.StartAddress)) Or _
                 IsNothing(griglia.ActiveSheet.Cells(r, Ecol.Type)) Or IsNothing(griglia.ActiveSheet.Cells(r, Ecol.BlockSIze)) _
                 Then
-                MsgBox(dd("ID_MSGBLD0005", r.ToString))
+                MsgBox(dd("ID_MSGBLD0005", (r + 1).ToString))
                 Return False
             End If
 
@@ -157,7 +157,7 @@ continua:
             If griglia.ActiveSheet.Cells(r, Ecol.SlaveID).Text = "" Or griglia.ActiveSheet.Cells(r, Ecol.StartAddress).Text = "" Or _
                 griglia.ActiveSheet.Cells(r, Ecol.Type).Text = "" Or griglia.ActiveSheet.Cells(r, Ecol.BlockSIze).Text = "" Then
                 Dim x As String = "ID_MSGBLD0006"
-                MsgBox(dd(x, r.ToString))
+                MsgBox(dd(x, (r + 1).ToString))
                 Return False
             End If
         Next
@@ -215,14 +215,14 @@ continua:
                 Salva()
                 DatiModificati = False
             Case "ANNULLA"
-                If (MsgBox(dd("ID_MSGBLD0008"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, mdlPrincipale.CompanyName) = MsgBoxResult.Yes) Then
+                If (MsgBox(dd("ID_MSGBLD0008"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, mdlPrincipale.Moduloapplicazione) = MsgBoxResult.Yes) Then
                     CaricaDati()
                 End If
             Case "ESCI"
                 ' Closing asks for confirmation only while DatiModificati is set. Any click on a
                 ' cell sets it, even when nothing is edited.
                 If Me.DatiModificati Then
-                    If (MsgBox(dd("ID_MSGBLD0009"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, mdlPrincipale.CompanyName) = MsgBoxResult.Yes) Then
+                    If (MsgBox(dd("ID_MSGBLD0009"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, mdlPrincipale.Moduloapplicazione) = MsgBoxResult.Yes) Then
                         Me.Close()
                     End If
                 Else

@@ -4,7 +4,16 @@
 ''' Hashtable filled by LoadLang before GetValue is used, because both members dereference it
 ''' without a check.
 ''' </summary>
-Class CLanguage
+Class LinguaItaliana
+
+    Public Sub New()
+        Lang = New Hashtable
+        LoadLang()
+    End Sub
+
+    Public Function Traduci(ByVal ID As String) As String
+        Return GetValue(ID)
+    End Function
     ''' <summary>
     ''' Keys and values are strings, but Hashtable stores them as Object, so GetValue converts the
     ''' value back with ToString. The default key comparison is case-sensitive:

@@ -25,9 +25,10 @@ Public Class Configurazione
     End Sub
 
     Private Sub Configurazione_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = ControlBackColor
-        Me.Font = ControlFont
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
         TraduciForm()
+        CaricaParametri()
         dsweb.Tables.Add("WebCam")
         dsweb.Tables(0).Columns.Add("Label")
         dsweb.Tables(0).Columns.Add("Url")
@@ -39,21 +40,40 @@ Public Class Configurazione
         Me.Close()
     End Sub
 
+    Private Sub CaricaParametri()
+        ApriConfig(DesignApplicationPath)
+        txtDBHost.Text = miaDB
+        txtDBName.Text = miaDBName
+        txtDBUser.Text = miaDBUser
+        txtDBPassword.Text = miaDBPassword
+        txtGalteroUrl.Text = miaGaltero
+        txtLayoutR1.Text = GridRow1
+        txtLayoutR2.Text = GridRow2
+        txtLayoutR3.Text = GridRow3
+        txtLayoutR4.Text = GridRow4
+        txtLayoutCol1.Text = GridCol1
+        txtLayoutCol2.Text = GridCol2
+        txtLayoutCol3.Text = GridCol3
+        txtLayoutCol4.Text = GridCol4
+        cmbLogLevel.SelectedIndex = Val(LogLevel)
+        chkkeyboard.Checked = (ShowKeyBoard = "1")
+    End Sub
+
     Private Sub SalvaParametri()
-        DBHost = txtDBHost.Text
-        DBName = txtDBName.Text
-        DBUser = txtDBUser.Text
-        DBPassword = txtDBPassword.Text
-        galteroUrl = txtGalteroUrl.Text
+        miaDB = txtDBHost.Text
+        miaDBName = txtDBName.Text
+        miaDBUser = txtDBUser.Text
+        miaDBPassword = txtDBPassword.Text
+        miaGaltero = txtGalteroUrl.Text
         ' Layout values are copied as typed, with no numeric check.
-        layoutR1 = txtLayoutR1.Text
-        layoutR2 = txtLayoutR2.Text
-        layoutR3 = txtLayoutR3.Text
-        layoutR4 = txtLayoutR4.Text
-        layoutCol1 = txtLayoutCol1.Text
-        layoutCol2 = txtLayoutCol2.Text
-        layoutCol3 = txtLayoutCol3.Text
-        layoutCol4 = txtLayoutCol4.Text
+        GridRow1 = txtLayoutR1.Text
+        GridRow2 = txtLayoutR2.Text
+        GridRow3 = txtLayoutR3.Text
+        GridRow4 = txtLayoutR4.Text
+        GridCol1 = txtLayoutCol1.Text
+        GridCol2 = txtLayoutCol2.Text
+        GridCol3 = txtLayoutCol3.Text
+        GridCol4 = txtLayoutCol4.Text
         ' Stored as a position in the combo list, so reordering its items changes the saved
         ' meaning. It is -1 if nothing is selected.
         logLevel = cmbLogLevel.SelectedIndex
@@ -65,7 +85,7 @@ Public Class Configurazione
         End If
 
         ' Runs only after every global above is assigned, so all of them are saved together.
-        SaveParametri(Reg_Root)
+        SalvaConfig(DesignApplicationPath)
         MsgBox(Globali.Tag("ID_MSGIMCF016"))
     End Sub
 

@@ -64,7 +64,7 @@ Public Class Drivers
         Me.GroupBoxDettaglio.BackColor = stile.WindowBackColor
         GroupBoxElencoUtenti.BackColor = stile.WindowBackColor
 
-        Me.Font = fontGenerale
+        Me.Font = FontDefault
 
         If operatingMode = OperatingModes.HMI Then
             txtIPAddress.Text = "127.0.0.1"
@@ -110,9 +110,9 @@ Public Class Drivers
 
         whereClause = " WHERE 1=1 "
 
-        If currentPlatform = Platforms.Windows Then
+        If Platforma = Platform.Windows Then
             whereClause = " WHERE WIN = 1 "
-        ElseIf currentPlatform = Platforms.Raspberry Then
+        ElseIf Platforma = Platform.Raspberry Then
             whereClause = " WHERE RPI = 1 "
         End If
 
@@ -338,7 +338,7 @@ Public Class Drivers
     Private Sub Cancella()
         If Not IsNothing(TreeView.SelectedNode) Then
             If MsgBox(dd("ID_MSGDRV0003", txtid.Text), MsgBoxStyle.Question + MsgBoxStyle.YesNo, Moduloapplicazione) = MsgBoxResult.Yes Then
-                Call DeleteModemProcess(txtid.Text)
+                Call DeleteDriverRecursive(txtid.Text)
                 FlagNuovo = False
                 ' The index must be read before dataLoad clears the nodes. It is then clamped, so
                 ' deleting the last of 5 nodes (index 4) selects index 3.

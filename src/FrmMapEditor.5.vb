@@ -204,9 +204,11 @@ Partial Public Class frmMapEditor
             cu.RollbackTransaction()
 
             MsgBox(dd("ID_MSGIMED024") & " " & ex.Message, MsgBoxStyle.Critical)
+            frmAttesaApertura.Hide()
+            Exit Sub
         End Try
 
-        Editato = False
+        definitoDaSalvare = False
         frmAttesaApertura.Hide()
         MsgBox(dd("ID_MSGIMED028"), MsgBoxStyle.Information)
 

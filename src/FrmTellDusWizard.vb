@@ -108,10 +108,11 @@ Public Class FrmTellDusWizard
 
                         Dim rv As New DataSet
                         ' Drivertype 42 is the type this import inserts. Every existing driver of
-                        ' that type is stopped first.
+                        ' that type is stopped and deleted with its devices and tags first.
                         If cu.readQuery("select id from tbl_driverdesc where drivertype=" & 42, rv) > 0 Then
                             For Each row As DataRow In rv.Tables(0).Rows
                                 cu.stopDriver(CStr(row("id")))
+                                DeleteDriverRecursive(CStr(row("id")))
                             Next
                         End If
 
@@ -146,22 +147,30 @@ Public Class FrmTellDusWizard
 
                         Dim deviceId As String = "devtelldus"
 
+                        ' Same rule for the device id, which another driver may already use.
+                        Dim cmdDev = cu.GetCommand()
+                        cmdDev.CommandText = "select count(*) from tbl_devices where id=@id"
+                        cmdDev.Parameters.AddWithValue("@id", deviceId)
+                        While CInt(cmdDev.ExecuteScalar()) > 0
+                            deviceId = deviceId + "1"
+                            cmdDev.Parameters("@id").Value = deviceId
+                        End While
+
                         cu.execQuery("insert into tbl_devices (id,description,driverid,notactive,notes) values ('" & deviceId & "','Device Telldus','" & driverId & "',0,'Automatic Import')")
 
-                        ' These are not reset for each subkey. A value absent from one device
-                        ' keeps what the previous device set.
-                        Dim code As String = ""
-                        Dim fade As String = ""
-                        Dim house As String = ""
-                        Dim model As String = ""
-                        Dim protocol As String = ""
-                        Dim system As String = ""
-                        Dim unit As String = ""
-                        Dim units As String = ""
-                        Dim name As String = ""
-                        Dim ssql As Object = ""
-
                         For Each s As String In subkeynames
+                            ' Reset for each subkey, so a value absent from one device stays empty.
+                            Dim code As String = ""
+                            Dim fade As String = ""
+                            Dim house As String = ""
+                            Dim model As String = ""
+                            Dim protocol As String = ""
+                            Dim system As String = ""
+                            Dim unit As String = ""
+                            Dim units As String = ""
+                            Dim name As String = ""
+                            Dim ssql As Object = ""
+
                             chiave3 = Registry.LocalMachine.OpenSubKey(RegKey + "\" + s)
                             Dim objcol2 As Hashtable = ParseRegistryKeys("HKEY_LOCAL_MACHINE\Software\Telldus\devices\" + s)
                             Dim valore2 As String
@@ -215,8 +224,7 @@ Public Class FrmTellDusWizard
                             ssql = ssql & ",0,0,0.0,0.0"
                             ssql = ssql & ")"
 
-                            ' Entries whose protocol is group get no tag. Protocol may still hold
-                            ' the previous device's value.
+                            ' Entries whose protocol is group get no tag.
                             If protocol.ToUpper <> "GROUP" Then
                                 cu.execQuery(ssql)
                             End If

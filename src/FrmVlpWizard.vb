@@ -19,7 +19,7 @@ Public Class FrmVlpWizard
     ''' Default schema location next to the executable. Step 3 may replace it with a path the user
     ''' picks.
     ''' </summary>
-    Dim fileShema As String = Application.StartupPath + "\" + "IPerSetDBSchema.xml"
+    Dim fileShema As String = Path.Combine(Application.StartupPath, "IPerSetDBSchema.xml")
     Dim myProcess As Process = New Diagnostics.Process()
     Dim vlp As ImportSchemaVlp
     Dim vlbDevice As String = ""
@@ -131,7 +131,8 @@ Public Class FrmVlpWizard
                     Else
                         proseguiEsecuzione = False
                     End If
-
+                Else
+                    fileShema = risultatoRicerca.Item(0)
                 End If
 
                 If proseguiEsecuzione = False Then
@@ -225,6 +226,7 @@ Public Class FrmVlpWizard
                 MessageBox.Show("Attenzione: dispositivo non trovato: si prega di creare il dispositivo associato al driver ", "No device", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 bypassCancelExit = True
                 Me.Close()
+                Return
             End If
             Dim vlbDeviceRow As DataRow
             ' If several devices match, the last row read is the one used.
@@ -316,11 +318,10 @@ Public Class FrmVlpWizard
                 End If
 
             Next
-            ' DataMember is needed because the source is a DataSet. The designer columns bind by
-            ' DataPropertyName to ID, DESCRIZIONE, AZIONE and TIPO, so these table column names
-            ' must stay the same.
-            grigliaDatiPreview.DataSource = dsGriglia
-            grigliaDatiPreview.DataMember = "PUNTI"
+            ' The table itself is the source (Mono's grid ignores a DataMember). The designer columns
+            ' bind by DataPropertyName to ID, DESCRIZIONE, AZIONE and TIPO, so these table column
+            ' names must stay the same.
+            grigliaDatiPreview.DataSource = dsGriglia.Tables("PUNTI")
             grigliaDatiPreview.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader)
         Catch ex As Exception
             MessageBox.Show("Generic Error: " + ex.Message + " " + If(ex.InnerException Is Nothing, "", ex.InnerException.ToString()), "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

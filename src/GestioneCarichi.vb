@@ -56,7 +56,7 @@ Public Class GestioneCarichi
         CaricaTags()
 
 
-        Me.BackColor = backColorStandard
+        Me.BackColor = ColoreDefault
 
     End Sub
 

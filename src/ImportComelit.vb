@@ -69,8 +69,8 @@ Public Class ImportComelit
     End Sub
 
     Private Sub ImportComelit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = _EnvColor
-        Me.Font = _EnvFont
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
         cmbVersione.Items.Add(My.Settings.SimpleProgVersion)
         TraduciForm()
         caricadevices()
@@ -164,8 +164,8 @@ Public Class ImportComelit
                         End If
                     End If
                     ' A new driver is allowed only while drivers stay within the licence, e.g. 3
-                    ' existing drivers need _LicNumber of at least 4.
-                    If _LicNumber >= counterdrv + 1 Then
+                    ' existing drivers need MaxDrivers of at least 4.
+                    If MaxDrivers >= counterdrv + 1 Then
 
                         ''inseriamo il driver (porta dinamica)
                         Dim queryins As String
@@ -269,7 +269,7 @@ Public Class ImportComelit
                     ' References are removed before the tags themselves, so nothing is left
                     ' pointing at a deleted tag.
                     For Each row As DataRow In ds2.Tables(0).Rows
-                        DeleteTagReferences(row("ID").ToString)
+                        DeleteTagRecursive(row("ID").ToString)
                     Next
 
                     db.execQuery("delete from tbl_tags where id_device='" & cmbDevice.SelectedValue & "' and (type='DO' or type='AO' or type='AI' or type='TZONA')")
@@ -508,7 +508,7 @@ Public Class ImportComelit
                 Next dr
 
                 ''preleviamo le zone delle uscite digitali
-                strQuery = "select zonaUscita,tipoUscita from usciteDigitali where zonauscita <> '0' and zonauscita <> null group by zonaUscita,tipoUscita"
+                strQuery = "select zonaUscita,tipoUscita from usciteDigitali where zonauscita <> '0' and zonauscita is not null group by zonaUscita,tipoUscita"
                 da = New OleDbDataAdapter(strQuery, conn)
                 ds = New DataSet
                 da.Fill(ds, "usciteDigitali")

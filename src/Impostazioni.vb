@@ -35,7 +35,7 @@ Public Class Impostazioni
         Me.BackColor = stile.WindowControlColor
 
         ''Set font
-        Me.Font = LinguaClass.GetFont()
+        Me.Font = FontDefault
 
         'Carica last hosts
         Dim prevhosts As String = My.Settings.PreviousHosts
@@ -60,19 +60,19 @@ Public Class Impostazioni
         ' opened.
         UltimaConnessione = ConnHost
 
-        Me.Label4.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0006")
-        Me.GroupBox1.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0005")
-        Me.Label3.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0007")
-        Me.Label2.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0008")
-        Me.Label1.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0009")
-        Me.Label8.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0010")
-        Me.GroupBox2.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0011")
-        Me.Button3.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0012")
-        Me.ToolBarButton6.ToolTipText = LinguaClass.GetItaLangVoices("ID_MSGIMP0013")
-        Me.ToolBarButton2.ToolTipText = LinguaClass.GetItaLangVoices("ID_MSGIMP0015")
-        Me.Button2.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0017")
-        Me.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0018")
-        Me.cbWorkOffline.Text = LinguaClass.GetItaLangVoices("ID_MSGIMP0019")
+        Me.Label4.Text = Traduci("ID_MSGIMP0006")
+        Me.GroupBox1.Text = Traduci("ID_MSGIMP0005")
+        Me.Label3.Text = Traduci("ID_MSGIMP0007")
+        Me.Label2.Text = Traduci("ID_MSGIMP0008")
+        Me.Label1.Text = Traduci("ID_MSGIMP0009")
+        Me.Label8.Text = Traduci("ID_MSGIMP0010")
+        Me.GroupBox2.Text = Traduci("ID_MSGIMP0011")
+        Me.Button3.Text = Traduci("ID_MSGIMP0012")
+        Me.ToolBarButton6.ToolTipText = Traduci("ID_MSGIMP0013")
+        Me.ToolBarButton2.ToolTipText = Traduci("ID_MSGIMP0015")
+        Me.Button2.Text = Traduci("ID_MSGIMP0017")
+        Me.Text = Traduci("ID_MSGIMP0018")
+        Me.cbWorkOffline.Text = Traduci("ID_MSGIMP0019")
 
         If Me.cmbHost.Text.Trim = "" Then
             Me.cbWorkOffline.Checked = True

@@ -96,13 +96,13 @@ Public Class InserimentoRapidoTags
         Label11.Text = dd("ID_MSGIRT0026")
         Label12.Text = dd("ID_MSGIRT0027")
         Label13.Text = dd("ID_MSGIRT0028")
-        Label14.Text = dd("ID_MSGIRT0029")
+        If TipoDriver <> "3" Then Label14.Text = dd("ID_MSGIRT0029")
         Button1.Text = dd("ID_MSGIRT0030")
 
         '---------------------------------------------------------
 
-        Me.BackColor = ColoreSfondoDialog
-        Me.Font = FontDialog
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
 
     End Sub
 

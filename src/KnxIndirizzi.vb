@@ -48,8 +48,8 @@ Public Class KnxIndirizzi
         pnlDimmer.Visible = False
         pnlAuto2M.Visible = False
 
-        Me.BackColor = Utility.sfondo_standard
-        Me.Font = Utility.Tipo_Carattere_Standard
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
 
         pnlAuto.Dock = DockStyle.Fill
         pnlLuce.Dock = DockStyle.Fill

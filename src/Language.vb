@@ -3,7 +3,16 @@
 ''' matched with default string equality, which is exact and case-sensitive: "id_msgabo0001" is a
 ''' different key from "ID_MSGABO0001" and comes back unchanged from GetLang.
 ''' </summary>
-Friend Class Language
+Friend Class LinguaInglese
+
+    Public Sub New()
+        Lang = New Hashtable
+        LoadLang()
+    End Sub
+
+    Public Function Traduci(ByVal ID As String) As String
+        Return GetLang(ID)
+    End Function
     ''' <summary>
     ''' Maps each id String to its text String. Because it is declared with Dim at class level, it
     ''' is private to this class and starts as Nothing. LoadLang and GetLang both dereference it, so

@@ -12,8 +12,8 @@ Public Class MMDMInputBox
 
     Private Sub MyInputBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Load graphic style
-        Me.BackColor = BackgroundColor
-        Me.Font = frmfont
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
 
         DriverName = New Hashtable
         RevDriverName = New Hashtable
@@ -28,7 +28,7 @@ Public Class MMDMInputBox
             "where dev.DriverID = dr.ID and dr.DriverType in ('19')"
 
         res = New DataSet
-        theApp.readQuery(strSql, res)
+        cu.readQuery(strSql, res)
         Dim dr As DataRow
         For Each dr In res.Tables(0).Rows
             valoreCombo = dr("ID") & " - " & dr("Description")

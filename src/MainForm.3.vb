@@ -15,7 +15,7 @@ Partial Public Class MainForm
             Exit Sub
         Else
             If MsgBox(ModGlobali.dd("ID_MSGMAF0002"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical) = MsgBoxResult.Yes Then
-                Call ModGlobali.Creazioneconfdatabase()
+                Call ModGlobali.ImportaDBIniziale()
             End If
         End If
 
@@ -52,10 +52,10 @@ Partial Public Class MainForm
         Dim Matched As System.Text.RegularExpressions.Match = InformixMatch.Match(ADate)
 
         If Matched.Success Then
-            ReturnDate = "convert(datetime, '" & Matched.Groups(1).Value & " " & _
-                        Matched.Groups(3).Value & "', 20)"
+            ReturnDate = "'" & Matched.Groups(1).Value & " " & _
+                        Matched.Groups(3).Value & "'"
         Else
-            ReturnDate = "'" & ModGlobali.Prepstring(ADate) & "'"
+            ReturnDate = "'" & ModGlobali.FormattaStringaSql(ADate) & "'"
         End If
 
         Return ReturnDate

@@ -204,7 +204,7 @@ Partial Public Class MainForm
                                 'Rimpiazzare Windows\\Docs... con valore vuoto su RASPI
 
                                 If LCase(myTable.Rows(currentRow)("PAR").ToString) = "mp3path" Then
-                                    If Main.DevicePlatform = Main.PlatformTypes.Raspberry Then
+                                    If Platforma = Platform.Raspberry Then
                                         If SeemsWindowsPath(myTable.Rows(currentRow)("VAL").ToString) = True Then
                                             ValueNames = "'" & myTable.Rows(currentRow)("PAR").ToString & "', ''"
                                         End If
@@ -612,7 +612,7 @@ Partial Public Class MainForm
                     SetEnableMyGalteRoMenu(False)
 
                     '02/07/2010
-                    If LicUseScripts = 0 Then
+                    If LicUseScript = 0 Then
                         ScriptEditorToolStripMenuItem.Enabled = False
                         VariabiliInterneToolStripMenuItem.Enabled = False
                     End If

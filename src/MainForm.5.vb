@@ -57,7 +57,7 @@ Partial Public Class MainForm
             SetEnableMyGalteRoMenu(False)
             ' These items are checked after SetEnableMyGalteRoMenu, so with no galteRo licence they end
             ' up disabled.
-            If G.LicMyGalteRo = 0 Then
+            If G.LicUseScript = 0 Then
                 ScriptEditorToolStripMenuItem.Enabled = False
                 VariabiliInterneToolStripMenuItem.Enabled = False
             End If
@@ -153,7 +153,7 @@ Partial Public Class MainForm
         Dim r As String
         ' A non-empty result is an error text. End then stops the process at once, so FormClosing
         ' and Disconnetti never run for this exit.
-        r = AbilitaTool(My.Application.Info.DirectoryPath & "\DBELicense.lic", False)
+        r = VerificaLicenza(My.Application.Info.DirectoryPath & "\DBELicense.lic", False)
         If r <> "" Then
             MsgBox(r)
             End
@@ -163,7 +163,7 @@ Partial Public Class MainForm
         Uncheck_Menu()
         ' Language codes 1 to 6 map to the language menu items; any other value only shows an
         ' error and leaves no item checked.
-        Select Case Linguaselezionata
+        Select Case CodiceLingua
             Case 1
                 ItalianoToolStripMenuItem.Checked = True
             Case 2
@@ -274,8 +274,8 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub Connetti(Optional ByVal dburi As String = "")
-        dlgimpostazioni = New Impostazioni()
-        dlgimpostazioni.ConnHost = My.Settings.DBHost
+        ImpostazioniCorrenti = New Impostazioni()
+        ImpostazioniCorrenti.ConnHost = My.Settings.DBHost
         Dim dbhost As String
         Dim dbname As String
         Dim dbuser As String
@@ -288,30 +288,30 @@ Partial Public Class MainForm
         Try
             ' Reading a missing setting throws, so each field falls back to its default instead of
             ' stopping the dialog setup.
-            dlgimpostazioni.ConnDB = My.Settings("DBName").ToString
+            ImpostazioniCorrenti.ConnDB = My.Settings("DBName").ToString
         Catch ex As Exception
-            dlgimpostazioni.ConnDB = "DOMO"
+            ImpostazioniCorrenti.ConnDB = "DOMO"
         End Try
         Try
-            dlgimpostazioni.ConnUser = My.Settings("userDB").ToString
+            ImpostazioniCorrenti.ConnUser = My.Settings("userDB").ToString
         Catch ex As Exception
-            dlgimpostazioni.ConnUser = "DOMOUSR"
+            ImpostazioniCorrenti.ConnUser = "DOMOUSR"
         End Try
         Try
-            dlgimpostazioni.ConnPwd = My.Settings("passDB").ToString
+            ImpostazioniCorrenti.ConnPwd = My.Settings("passDB").ToString
         Catch ex As Exception
-            dlgimpostazioni.ConnPwd = "<DB_PASSWORD>"
+            ImpostazioniCorrenti.ConnPwd = "<DB_PASSWORD>"
         End Try
 
         dbuser = ""
         dbpwd = ""
-        If dlgimpostazioni.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        If ImpostazioniCorrenti.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Try
-                dbhost = dlgimpostazioni.ConnHost
-                dbname = dlgimpostazioni.ConnDB
-                dbuser = dlgimpostazioni.ConnUser
-                dbpwd = dlgimpostazioni.ConnPwd
-                dbtype = dlgimpostazioni.DBType
+                dbhost = ImpostazioniCorrenti.ConnHost
+                dbname = ImpostazioniCorrenti.ConnDB
+                dbuser = ImpostazioniCorrenti.ConnUser
+                dbpwd = ImpostazioniCorrenti.ConnPwd
+                dbtype = ImpostazioniCorrenti.DBType
                 ' An empty host means a local database, and the file DOMO.FDB next to the
                 ' executable replaces any name entered in the dialog.
                 If UCase(dbhost) = "" Then dbname = My.Application.Info.DirectoryPath & "\DOMO.FDB"
@@ -331,8 +331,8 @@ Partial Public Class MainForm
             My.Settings.DBHost = dbhost
             svi = ""
             svs = ""
-            svi = ChecklicenseiDOM()
-            svs = AbilitaTool(My.Application.Info.DirectoryPath & "\DBELicense.lic", True)
+            svi = VerificaVersioneDB()
+            svs = VerificaLicenza(My.Application.Info.DirectoryPath & "\DBELicense.lic", True)
             ' An galteRo licence message is only shown and the menus are still enabled. Only a
             ' DBELicense error closes the connection and leaves.
             If svi <> "" Then
@@ -355,7 +355,7 @@ Partial Public Class MainForm
             NomeProgetto = CaricaNomeProgetto()
             ' The "ihw" parameter defaults to "0" and is cast straight to TipoHardware, so it must
             ' hold an integer.
-            TipoHW = CType(CInt(LeggiParametro("ihw", CStr(0))), TipoHardware)
+            Platforma = CType(CInt(LeggiParametro("ihw", CStr(0))), Platform)
             ' Save persists the new DBHost before Reload refreshes the in-memory settings.
             My.Settings.Save()
             My.Settings.Reload()
@@ -389,8 +389,8 @@ Partial Public Class MainForm
         RemoteConnection = RemoteHost
         infoC = ""
         r = ""
-        infoC = ChecklicenseiDOM()
-        r = AbilitaTool(My.Application.Info.DirectoryPath & "\DBELicense.lic", True)
+        infoC = VerificaVersioneDB()
+        r = VerificaLicenza(My.Application.Info.DirectoryPath & "\DBELicense.lic", True)
         If infoC <> "" Then
             MsgBox(infoC)
             Dim modP As New Parameters("Skin")
@@ -411,7 +411,7 @@ Partial Public Class MainForm
             End If
         End If
         NomeProgetto = CaricaNomeProgetto()
-        TipoHW = CType(CInt(LeggiParametro("ihw", CStr(0))), TipoHardware)
+        Platforma = CType(CInt(LeggiParametro("ihw", CStr(0))), Platform)
         Dim d2 As New DelegateImpostaTitoloForm(AddressOf ImpostaTitoloForm)
         BeginInvoke(d2)
         Dim d3 As New DelegateSetExtraGlobalSettings(AddressOf SetExtraGlobalSettings)

@@ -298,7 +298,6 @@ Partial Public Class MainForm
             wnd.MdiParent = Me
             wnd.WindowState = FormWindowState.Maximized
             wnd.Show()
-            LoadAmbienti()
             Me.Height += 1 : Me.Height -= 1               ' Forza alcuni ridimensionamenti richiesti dalla scrollbar
             Application.DoEvents()
 
@@ -331,7 +330,7 @@ Partial Public Class MainForm
             cu = Nothing
         End If
         RemoteConnection = ""
-        Me.Text = T01 & " - " & dd("ID_MSGMAF0024")
+        Me.Text = ConfBTN & " - " & dd("ID_MSGMAF0024")
         Return True
     End Function
 
@@ -370,7 +369,7 @@ Partial Public Class MainForm
         End If
 
         ' Add any initialization after the InitializeComponent() call.
-        Me.Font = AppFont
+        Me.Font = FontDefault
     End Sub
 
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
@@ -438,7 +437,7 @@ Partial Public Class MainForm
         Dim srvName As String
         Dim Platform As String
 
-        Platform = SearchDBSettings("ihw", "-1")       '-1 se non trova HWKEY nel file ConfigServer.ini
+        Platform = LeggiParametro("ihw", "-1")       '-1 se non trova HWKEY nel file ConfigServer.ini
 
         If Platform = "-1" Then
             MsgBox("Undefined platform", MsgBoxStyle.Critical)
@@ -475,6 +474,7 @@ Partial Public Class MainForm
                 i = 6
 
                 While i > 0
+                    ds.Clear()
                     cu.readQuery(sqlst, ds)
                     If ds.Tables(0).Rows(0).Item("VAL").ToString = "" Then
                         Exit While
@@ -492,7 +492,7 @@ Partial Public Class MainForm
                     Exit Sub
                 End If
 
-                VALNew = SearchDBSettings("DBECMD", Platform, "CMDRESTART", "-1")
+                VALNew = LeggiXParametro("DBECMD", Platform, "CMDRESTART", "-1")
                 If VALNew = "-1" Then
                     MsgBox("Undefined restart command", MsgBoxStyle.Critical)
                     Exit Sub
@@ -510,7 +510,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ConfiguraToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfiguraToolStripMenuItem.Click
-        If Now > MAF Then
+        If DataLimite <> Date.MinValue AndAlso Now > DataLimite Then
             End
         End If
 
@@ -532,12 +532,12 @@ Partial Public Class MainForm
     Private Sub ItalianoToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItalianoToolStripMenuItem.Click
         ' chiudere i form aperti
 
-        If ModDebug.LinguaAttuale <> 1 Then
+        If ModDebug.CodiceLingua <> 1 Then
 
             If Me.MdiChildren.GetLength(0) > 0 Then
                 MsgBox(dd("ID_MSGMAF0088"), MsgBoxStyle.Information)
             Else
-                LinguaCorrente(1)
+                ImpostaLingua(1)
                 TraduciForm()
                 Uncheck_Menu()
                 sender.checked = True
@@ -549,12 +549,12 @@ Partial Public Class MainForm
     Private Sub EnglishToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnglishToolStripMenuItem.Click
         ' chiudere i form aperti
 
-        If ModDebug.LinguaAttuale <> 2 Then
+        If ModDebug.CodiceLingua <> 2 Then
 
             If Me.MdiChildren.GetLength(0) > 0 Then
                 MsgBox(dd("ID_MSGMAF0088"), MsgBoxStyle.Information)
             Else
-                LinguaCorrente(2)
+                ImpostaLingua(2)
                 TraduciForm()
                 Uncheck_Menu()
                 sender.checked = True
@@ -566,11 +566,11 @@ Partial Public Class MainForm
     Private Sub SpagnoloToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpagnoloToolStripMenuItem.Click
         ' chiudere i form aperti
 
-        If ModDebug.LinguaAttuale <> 4 Then
+        If ModDebug.CodiceLingua <> 4 Then
             If Me.MdiChildren.GetLength(0) > 0 Then
                 MsgBox(dd("ID_MSGMAF0088"), MsgBoxStyle.Information)
             Else
-                LinguaCorrente(4)
+                ImpostaLingua(4)
                 TraduciForm()
                 Uncheck_Menu()
                 sender.checked = True
@@ -582,11 +582,11 @@ Partial Public Class MainForm
     Private Sub FranceseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FranceseToolStripMenuItem.Click
         ' chiudere i form aperti
 
-        If ModDebug.LinguaAttuale <> 3 Then
+        If ModDebug.CodiceLingua <> 3 Then
             If Me.MdiChildren.GetLength(0) > 0 Then
                 MsgBox(dd("ID_MSGMAF0088"), MsgBoxStyle.Information)
             Else
-                LinguaCorrente(3)
+                ImpostaLingua(3)
                 TraduciForm()
                 Uncheck_Menu()
                 sender.checked = True
@@ -599,11 +599,11 @@ Partial Public Class MainForm
     Private Sub RumenoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RumenoToolStripMenuItem.Click
         ' chiudere i form aperti
 
-        If ModDebug.LinguaAttuale <> 5 Then
+        If ModDebug.CodiceLingua <> 5 Then
             If Me.MdiChildren.GetLength(0) > 0 Then
                 MsgBox(dd("ID_MSGMAF0088"), MsgBoxStyle.Information)
             Else
-                LinguaCorrente(5)
+                ImpostaLingua(5)
                 TraduciForm()
                 Uncheck_Menu()
                 sender.checked = True

@@ -11,14 +11,14 @@ Partial Public Class MainForm
     Private Sub PortogheseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PortogheseToolStripMenuItem.Click
         ' The value 6 selects Portuguese. Choosing the language already active does nothing, so
         ' the form is not translated again.
-        If language = 6 Then Exit Sub
+        If CodiceLingua = 6 Then Exit Sub
 
         ' The language can change only while no MDI child is open. Otherwise a message is shown
         ' and the language, translation and check marks stay as they are.
         If MdiChildren.GetLength(0) > 0 Then
             MsgBox(dd("ID_MSGMAF0088"), MsgBoxStyle.Information)
         Else
-            language = 6
+            CodiceLingua = 6
             TraduciForm()
             Uncheck_Menu()
             ' sender is the clicked menu item. It is checked only after Uncheck_Menu has cleared
@@ -116,8 +116,9 @@ Partial Public Class MainForm
             Dim res As DialogResult = frm.ShowDialog()
 
             If res = Windows.Forms.DialogResult.OK Then
-
-
+                WorkerReset()
+                AddHandler BackWorker.DoWork, AddressOf WorkerConnettiEx
+                WaitStart(dd("ID_MSGMAF0095", frm.Host), "", True, New Object() {frm.Uri, frm.Host})
             End If
         Catch ex As Exception
             CloseOthersForms()
@@ -483,7 +484,7 @@ Partial Public Class MainForm
 
 
                 st = New System.Text.StringBuilder
-                st.Append("#DEV: device").Append(thisdrv).Append(", driver ").Append(thisdrv).Append(" ").Append(thisdrv)
+                st.Append("#DEV: device").Append(thisdrv).Append(", driver ").Append(row("ID")).Append(" ").Append(row("PROCESSNAME"))
                 infile.WriteLine(st.ToString)
 
 

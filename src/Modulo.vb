@@ -202,9 +202,9 @@ Module Modulo
     Public FontDefault As Font
     Public DimensioneDefault As Size
     Public ImpostazioniCorrenti As Impostazioni
-    Public ControlloLicenzaAttivo As Boolean
+    Public ControlloLicenzaAttivo As Boolean = True
     Public ModoOffline As Boolean
-    Public WaitForm As WaitForm
+    Public WaitForm As New WaitForm
     Public BackWorker As BackgroundWorker
     Public GridColorEnabled As Color
     Public GridColorDisabled As Color
@@ -235,7 +235,7 @@ Module Modulo
 #End Region
 
 #Region "Setting dataset functions"
-    Private SettingFileName
+    Private SettingFileName As String = Path.Combine(Application.LocalUserAppDataPath, "SettingPar.xml")
     Private SettingDs As DataSet
 
     ''' <summary>
@@ -631,7 +631,7 @@ Module Modulo
                     Return False
                 End If
             Catch ex As Exception
-                Return CBool(Traduci("ID_MSGMD10001", ex.Message))
+                Return False
             End Try
         Else
             Return False

@@ -7,8 +7,8 @@ Public Class MyInputBox
 
     Private Sub MyInputBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.TextBox1.Focus()
-        Me.BackColor = ConfigForm.BackColor
-        Me.Font = ConfigForm.Font
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
     End Sub
     Public Sub New(ByVal Titolo As String, ByVal TestoPrompt As String, ByVal ValoreDefault As String)
         ' Chiamata richiesta dalla finestra di progettazione.

@@ -53,7 +53,9 @@ Partial Public Class NotificheRegole
 
         'Chiamata richiesta da Progettazione Windows Form.
         InitializeComponent()
-
+        'Colori delle celle abilitate e disabilitate della griglia
+        GridColorEnabled = Color.White
+        GridColorDisabled = Color.Beige
     End Sub
 
     Private Sub Devices_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing

@@ -56,7 +56,7 @@ Public Class Parameters
     Public Sub Carica()
         Dim tmpQuery As String = "SELECT * FROM TBL_PARAMETERS" & filtro
         Dim ds As New DataSet()
-        readQuery(tmpQuery, ds)
+        cu.readQuery(tmpQuery, ds)
         ' With no matching row the properties keep their current values.
         If ds.Tables(0).Rows.Count > 0 Then
             LeggiDaRiga(ds.Tables(0).Rows(0))
@@ -88,7 +88,7 @@ Public Class Parameters
                             SqlTesto(Parametro) & "','" & _
                             SqlTesto(Valore) & "')"
         End If
-        execQuery(tmpQuery)
+        cu.execQuery(tmpQuery)
     End Sub
 
     ''' <summary>
@@ -97,13 +97,13 @@ Public Class Parameters
     Public Sub SalvaInsertOfUpdate()
         ' HAVING COUNT(*) = 0 yields a row only when the name is absent, so the placeholder is
         ' inserted at most once; it must run before the UPDATE, which needs the row to exist.
-        execQuery("INSERT INTO TBL_PARAMETERS " & _
+        cu.execQuery("INSERT INTO TBL_PARAMETERS " & _
                  "(PAR, VAL) " & _
                  "SELECT '" & SqlTesto(ParamName) & "', '' " & _
                  "FROM TBL_PARAMETERS " & _
                  "WHERE PAR = '" & SqlTesto(ParamName) & "' " & _
                  "HAVING COUNT(*) = 0")
-        execQuery("UPDATE TBL_PARAMETERS " & _
+        cu.execQuery("UPDATE TBL_PARAMETERS " & _
                   "SET VAL='" & SqlTesto(Valore) & "' " & _
                   "WHERE PAR = '" & SqlTesto(ParamName) & "'")
     End Sub

@@ -107,7 +107,7 @@ Partial Public Class Parametri
         gbTemplateImpExp.BackColor = stile.WindowBackColor
 
         'font griglia da palette
-        Me.Font = da
+        Me.Font = FontDefault
         '-- Sezione generale
 
         btCaricaLogoII.Text = dd("ID_MSGPRT0034")
@@ -352,8 +352,8 @@ Partial Public Class Parametri
         cmbSkin.Text = Skin.Valore
 
         ' These tabs are removed, not hidden, when DEMO or UserTesting is not 1.
-        If DEMO <> 1 Then TabControl.TabPages.Remove(TabPage6) 'tab modalita' evoluta
-        If UserTesting <> 1 Then TabControl.TabPages.Remove(TabPage7)
+        If LicUseMapWeb <> 1 Then TabControl.TabPages.Remove(TabPage6) 'tab modalita' evoluta
+        If LicUseDataLogger <> 1 Then TabControl.TabPages.Remove(TabPage7)
         ' IHW stays Nothing when no "ihw" row exists. In that case the status label and the remote
         ' mode checkbox keep what the parameter loop set.
         If Not IHW Is Nothing Then
@@ -362,7 +362,7 @@ Partial Public Class Parametri
             ' of type 39 is configured.
             If IHW.Valore = "2" Then
                 labStatoMaster.Text = dd("ID_MSGPRT0071")
-                If UserTesting <> 1 Then
+                If LicUseDataLogger <> 1 Then
                     chkDLModoRemoto.Checked = False
                     chkDLModoRemoto.Enabled = False
                 End If
@@ -394,7 +394,7 @@ Partial Public Class Parametri
     ''' </summary>
     Private Function FolderName(ByVal Stringa As String) As String
         Stringa = StrReverse(Stringa)
-        Stringa = Mid(Stringa, 1, InStr(Stringa, "\", CompareMethod.Text) - 1)
+        Stringa = Mid(Stringa, 1, InStr(Stringa, IO.Path.DirectorySeparatorChar, CompareMethod.Text) - 1)
         Return StrReverse(Stringa)
     End Function
 

@@ -14,7 +14,7 @@ Partial Public Class Parametri
     ''' </summary>
     Private Function FileName(ByVal Stringa As String) As String
         Stringa = StrReverse(Stringa)
-        Stringa = Mid(Stringa, 1, InStr(Stringa, "\", CompareMethod.Text) - 1)
+        Stringa = Mid(Stringa, 1, InStr(Stringa, IO.Path.DirectorySeparatorChar, CompareMethod.Text) - 1)
         Stringa = Mid(Stringa, InStr(Stringa, ".", CompareMethod.Text) + 1)
         Return StrReverse(Stringa)
     End Function

@@ -10,7 +10,7 @@ Inherits System.Windows.Forms.Form
         cmbCaricoTag.CaricaTags()
         ' A value of 0 means the multilingual module is absent, so its options stay disabled.
         ' Nothing here enables them again.
-        If ModuloLinguistico = 0 Then
+        If UseMultiLangControls = 0 Then
             GroupBox2.Enabled = False
         End If
     End Sub

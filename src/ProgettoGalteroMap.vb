@@ -12,6 +12,7 @@ Public Class ProgettoGalteroMap
     Public ListaImmagini As New ArrayList
     Public ImmagineSfondo As Image = Nothing
     Public ImmagineSfondoPath As String = ""
+    Public ProjectChanged As Boolean = False
 
     Public Sub New()
         ' Columns added by name only are String typed, so IDs, MapType and coordinates are all
@@ -387,7 +388,7 @@ Public Class ProgettoGalteroMap
                         objImmagine.idambiente = idambiente
                         ListaImmagini.RemoveAt(j)
                         If Su Then
-                            ListaImmagini.Insert(j - 1, objImmagine)
+                            ListaImmagini.Insert(Math.Max(j - 1, 0), objImmagine)
                             Exit For
                         Else
                             If j + 1 > ListaImmagini.Count - 1 Then

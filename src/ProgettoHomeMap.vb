@@ -18,6 +18,7 @@ Public Class ProgettoHomeMap
     Public ListaImmagini As New ArrayList
     Public ImmagineSfondo As Image = Nothing
     Public ImmagineSfondoPath As String = ""
+    Public F_Documento_Modificato As Boolean = False
    
     Sub New()
         ' Columns are untyped and Location holds "X;Y" text. Lookups written as "id" or "location"

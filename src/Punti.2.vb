@@ -126,7 +126,7 @@ Partial Public Class Punti
     Private Sub Punti_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If e.CloseReason <> CloseReason.MdiFormClosing Then
             If DatiModificati Then
-                If MsgBox(ML("ID_MSGPTI0044"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, TitoloConferma) = MsgBoxResult.No Then
+                If MsgBox(ML("ID_MSGPTI0044"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, Moduloapplicazione) = MsgBoxResult.No Then
                     e.Cancel = True
                 End If
             End If
@@ -264,6 +264,7 @@ Partial Public Class Punti
         Griglia.ActiveSheet.Columns(50).Label = "Param10"
 
         Me.ToolBarButton41.ToolTipText = ML("ID_MSGPTI0078") 'CARICA DAL FILE INT I PUNTI DI UNA VARIABILE 
+        Me.ToolBarButton42.ToolTipText = ML("ID_MSGPTI0079") 'Inserimento rapido
 
         Me.ToolBarButton2.ToolTipText = ML("ID_MSGPTI0083") 'SALVA
         Me.ToolBarButton3.ToolTipText = ML("ID_MSGPTI0085") 'AGGIORNAMENTO FIRMWARE E SINCRONIZZAZIONE
@@ -279,7 +280,7 @@ Partial Public Class Punti
         Me.BackColor = stile.WindowBackColor
         Me.GroupBox1.BackColor = stile.WindowBackColor
         Me.GroupBox2.BackColor = stile.WindowBackColor
-        Me.Font = FontStandard
+        Me.Font = FontDefault
         Me.GroupBox2.Text = ML("ID_MSGPTI0107") ' Diagnostica di sistema
         GroupBox1.Text = ML("ID_MSGPTI0108") ' Lista Dispositivi 
 

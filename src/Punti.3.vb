@@ -34,7 +34,7 @@ Partial Public Class Punti
         ' value, text or per-cell state from it survives. The rows are then recreated empty, up to
         ' the licensed tag count.
         Griglia.ActiveSheet.Rows.Count = 0
-        Griglia.ActiveSheet.Rows.Count = bDBE.gl_num_tags
+        Griglia.ActiveSheet.Rows.Count = bDBE.MaxTagSupportati
 
         ' The grid and the group box stay disabled unless a tree node is selected. If there are no
         ' nodes, or reading the selection throws, the method returns with both disabled. When
@@ -77,7 +77,7 @@ Partial Public Class Punti
         If UCase(bDBE.ReadDbNODBNull(dsDev.Tables(0).Rows(r).Item("driverType"), "")) = "1" Or
             UCase(bDBE.ReadDbNODBNull(dsDev.Tables(0).Rows(r).Item("driverType"), "")) = "2" Or
             UCase(bDBE.ReadDbNODBNull(dsDev.Tables(0).Rows(r).Item("driverType"), "")) = "5" Then
-            btnBlocchi.Enabled = True
+            btnBlocchi.Enabled = True : btnBlocchi.Visible = True
         Else
             btnBlocchi.Enabled = False
             btnBlocchi.Visible = False
@@ -193,7 +193,7 @@ Partial Public Class Punti
                 DTcombo(2) = "ZONA FILO"
                 DTcombo(3) = "ZONA RADIO"
             Case 27
-                ReDim DTcombo(3)
+                ReDim DTcombo(2)
                 DTcombo(0) = "AREA"
                 DTcombo(1) = "AREE"
                 DTcombo(2) = "ZONA FILO"
@@ -258,16 +258,16 @@ Partial Public Class Punti
                     DTcombo(i) = NuvoTagTypes(i)
                 Next
             Case 31
-                ReDim DTcombo(3)
+                ReDim DTcombo(1)
                 DTcombo(0) = "AO"
                 DTcombo(1) = "HELVAR GROUP"
             Case 32
-                ReDim DTcombo(3)
+                ReDim DTcombo(2)
                 DTcombo(0) = "IRTRANS TV REMOTE"
                 DTcombo(1) = "IRTRANS A/C REMOTE"
                 DTcombo(2) = "IRTRANS SLIDE REMOTE"
             Case 33
-                ReDim DTcombo(8)
+                ReDim DTcombo(7)
                 DTcombo(0) = "DI"
                 DTcombo(1) = "DO"
                 DTcombo(2) = "AI"
@@ -297,9 +297,9 @@ Partial Public Class Punti
 
         Dim cbs As FarPoint.Win.Spread.CellType.ComboBoxCellType = New FarPoint.Win.Spread.CellType.ComboBoxCellType
 
-        ' With EditorValue.String the cell's Value is the description text itself. This matches
-        ' the scriptdescription written into column 52 for each row.
-        cbs.EditorValue = FarPoint.Win.Spread.CellType.EditorValue.String
+        ' With EditorValue.Index the cell's Value is the position of the scriptdescription written
+        ' into column 52 for each row, the 1-based script row that SaveTags reads.
+        cbs.EditorValue = FarPoint.Win.Spread.CellType.EditorValue.Index
         Dim DTcombos(0) As String
 
         dsScript.Tables.Clear()
@@ -1324,7 +1324,7 @@ Partial Public Class Punti
                 ' An error while filling a row is reported, but the loop goes on. j still
                 ' advances, so a partly filled row stays in the grid and the next tag starts on a
                 ' new row.
-                MsgBox(bDBE.dd("ID_MSGPTI0045 ", ex.Message), MsgBoxStyle.Critical)
+                MsgBox(bDBE.dd("ID_MSGPTI0045", ex.Message), MsgBoxStyle.Critical)
             End Try
 
 

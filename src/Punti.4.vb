@@ -19,8 +19,8 @@ Partial Public Class Punti
             ' unchanged and needs no rollback.
             If Not ControllaCampi(currDevId, currSelDev) Then Return
 
-            If Griglia.ActiveSheet.GetLastNonEmptyRow(NonEmptyItemFlag.Data) - 1 > NSS.MAX_NUM_TAG Then
-                NSS.WaitError(NSS.DC("ID_MSGPTI0001", New String() {NSS.MAX_NUM_TAG}))
+            If Griglia.ActiveSheet.GetLastNonEmptyRow(NonEmptyItemFlag.Data) + 1 > NSS.MaxTagSupportati Then
+                NSS.WaitError(NSS.Traduci("ID_MSGPTI0001", New String() {NSS.MaxTagSupportati}))
                 Return
             End If
             ' Everything from here to the commit is one transaction. It covers the removed points,
@@ -30,7 +30,7 @@ Partial Public Class Punti
             'cancello i punti da eliminare
             If Not TagToRemove Is Nothing Then
                 For Each objTag As String In TagToRemove
-                    NSS.DeleteTagAndDependency(objTag)
+                    NSS.DeleteTagRecursive(objTag)
                 Next
                 TagToRemove.Clear()
             End If
@@ -65,7 +65,7 @@ Partial Public Class Punti
                     sqlValori = "'0'"
                 End If
                 sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 0).Text) & "'"
-                sqlValori &= ",'" & NSS.PointCheckText(Griglia.ActiveSheet.Cells(rowLine, 1).Text) & "'"
+                sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 1).Text) & "'"
                 ' For KNX the address cell in the grid itself is rewritten before it is read
                 ' below, so the grid keeps the composed address after saving. Cells 7 and 8 hold
                 ' "-"-separated parts of the form "label:value". Only the text after the first ":"
@@ -130,7 +130,7 @@ Partial Public Class Punti
                     Case 3 'PROCONOS
                         sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 27).Value) & "'"
                         sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 28).Value) & "'"
-                        sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 21).Value) & "1'"
+                        sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 21).Value) & "'"
                     Case 41
                         sqlValori &= ",'0'"
                         sqlValori &= ",'0'"
@@ -194,7 +194,7 @@ Partial Public Class Punti
                         End Select
                     Case 8
                         sqlValori &= ",'0'"
-                        sqlValori &= ",'" & SqlText(NSS.Val(Griglia.ActiveSheet.Cells(rowLine, 28).Value, "0")) & "'"
+                        sqlValori &= ",'" & SqlText(NSS.NullToString(Griglia.ActiveSheet.Cells(rowLine, 28).Value, "0")) & "'"
                         ' A blank or whitespace-only slave id is stored as "0".
                         If Griglia.ActiveSheet.Cells(rowLine, 21).Text.Trim = "" Then
                             sqlValori &= ",'0'"
@@ -269,7 +269,7 @@ Partial Public Class Punti
                 Else
                     sqlValori &= ",'0'"
                 End If
-                sqlValori &= ",'" & NSS.PointCheckText(Griglia.ActiveSheet.Cells(rowLine, 51).Text) & "'" 'Note Tag, richieste da IfSF 
+                sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 51).Text) & "'" 'Note Tag, richieste da IfSF 
                 sqlValori &= ",'" & SqlText(dsDev.Tables(0).Rows(currSelDev).Item("ID")) & "'"
 
                 ' Cell 52 is a 1-based position in dsScript.Tables(0). For example, 3 stores the
@@ -343,7 +343,7 @@ Partial Public Class Punti
                         sqlValori &= ",'0','" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 5).Text) & "', 0, 0, 0" 'campo cmdAddress
 
                     Case 45, 47, 48
-                        sqlValori &= ",'0','" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 5).Text) & "', 0, 0, 0" 'Lo stato in questo caso del pul è nel campo cmd
+                        sqlValori &= ",'0','" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 5).Text) & "', 0, '" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 30).Text) & "', 0" 'Lo stato in questo caso del pul è nel campo cmd
 
                     Case Else
 
@@ -357,6 +357,7 @@ Partial Public Class Punti
                     ' These drivers store cells 41 to 48 as Param01 to Param08 and leave Param09
                     ' and Param10 empty.
                     Case 42, 44, 45, 47, 48
+                        If NSS.TagHasExtraParams Then
                         sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 41).Text) & "'"
                         sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 42).Text) & "'"
                         sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 43).Text) & "'"
@@ -367,6 +368,7 @@ Partial Public Class Punti
                         sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 48).Text) & "'"
                         sqlValori &= ",''"
                         sqlValori &= ",''"
+                        End If
                     Case 36
                         If NSS.TagHasExtraParams Then
                             sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 41).Text) & "'"
@@ -394,6 +396,7 @@ Partial Public Class Punti
             ' together with the tags.
             NSS.Save_TagParamExtScript()
             NSS.cu.CommitTransaction()
+            DatiModificati = False
         Catch ex As Exception
             ' The message is shown before the rollback. The grid keeps any KNX address rewrites
             ' even though nothing was saved.

@@ -53,7 +53,7 @@ Partial Public Class Punti
                     Return False
                 End If
 
-                If Not NomeValido(ns) Then
+                If Not IsAlphaNumeric(ns) Then
                     MsgBox(dd("ID_MSGPTI0006", xx + 1), MsgBoxStyle.Critical)
                     Return False
                 End If
@@ -71,7 +71,7 @@ Partial Public Class Punti
 
                 'RIMOSSO CONTROLLO SU NOMEPUNTO
                 'CONTROLLA TIPO PUNTO
-                tipoDrv = UCase(eWVal(dsDev.Tables(0).Rows(Integer.Parse(twptag))("driverType"), ""))
+                tipoDrv = UCase(NullToString(dsDev.Tables(0).Rows(Integer.Parse(twptag))("driverType"), ""))
                 ' The cases below are numbers, so the string tipoDrv is converted to a number
                 ' to compare. driverType must therefore be numeric text.
                 Select Case tipoDrv
@@ -137,7 +137,7 @@ Partial Public Class Punti
                 ' Runs after the first Select, so defaults filled there (address "1" for 34,
                 ' 35, 42, 44, 45, 47) are already in the grid. The cases here compare exact
                 ' text.
-                Select Case UCase(eWVal(dsDev.Tables(0).Rows(Integer.Parse(twptag))("driverType"), ""))
+                Select Case UCase(NullToString(dsDev.Tables(0).Rows(Integer.Parse(twptag))("driverType"), ""))
                     Case "3"
                         ' Only values 0 and 1 of column 26 have required fields. Any other
                         ' value passes unchecked.

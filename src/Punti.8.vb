@@ -1,6 +1,7 @@
 Imports FarPoint.Excel
 Imports FarPoint.Win.Spread
 Imports FarPoint.Win.Spread.CellType
+Imports ThisPT = ZenleLin.Modulo
 Partial Public Class Punti
     Inherits System.Windows.Forms.Form
 

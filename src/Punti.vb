@@ -27,6 +27,7 @@ Partial Public Class Punti
     ''' tell the two delete buttons apart.
     ''' </summary>
     Friend WithEvents ToolBarButton41 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton42 As System.Windows.Forms.ToolBarButton
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
 
     'Richiesto da Progettazione Windows Form
@@ -49,6 +50,7 @@ Partial Public Class Punti
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.ToolBar2 = New System.Windows.Forms.ToolBar
         Me.ToolBarButton41 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton42 = New System.Windows.Forms.ToolBarButton
         Me.ImageListStandardButtons = New System.Windows.Forms.ImageList(Me.components)
         Me.Griglia = New FarPoint.Win.Spread.FpSpread
         Me.Griglia_Sheet1 = New FarPoint.Win.Spread.SheetView
@@ -164,7 +166,7 @@ Partial Public Class Punti
         'ToolBar2
         '
         Me.ToolBar2.Appearance = System.Windows.Forms.ToolBarAppearance.Flat
-        Me.ToolBar2.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.ToolBarButton41})
+        Me.ToolBar2.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.ToolBarButton41, Me.ToolBarButton42})
         Me.ToolBar2.Divider = False
         Me.ToolBar2.Dock = System.Windows.Forms.DockStyle.Right
         Me.ToolBar2.DropDownArrows = True
@@ -181,6 +183,13 @@ Partial Public Class Punti
         Me.ToolBarButton41.Name = "ToolBarButton41"
         Me.ToolBarButton41.Tag = "ELIMINA"
         Me.ToolBarButton41.ToolTipText = "Elimina controllo selezionato"
+        '
+        'ToolBarButton42
+        '
+        Me.ToolBarButton42.ImageIndex = 0
+        Me.ToolBarButton42.Name = "ToolBarButton42"
+        Me.ToolBarButton42.Tag = "NUOVO"
+        Me.ToolBarButton42.ToolTipText = "Inserimento rapido tags"
         '
         'ImageListStandardButtons
         '
@@ -388,41 +397,42 @@ Partial Public Class Punti
     Friend WithEvents btnAddDevice As System.Windows.Forms.Button
     Friend WithEvents btnZWaveConfig As System.Windows.Forms.Button
 
-    Private ColorEnabled As Color
-    Private ColorDisabled As Color
-    Private stile As Stile
-    Private dsScript As DataSet
+    Private ColorEnabled As Color = Color.White
+    Private ColorDisabled As Color = Color.LightGray
+    Private stile As New Stile
+    Private dsScript As New DataSet
     Private loading As Boolean
-    Private dsDev As DataSet
+    Private dsDev As New DataSet
 
-    Private StringaComboDigitali() As String, StringaComboDigitaliWDB() As String, StringaComboAnalogici() As String, StringaComboDigitali_v() As Integer, StringaComboAnalogici_v() As Integer
-    Private StringaComboAI() As String 'Gestione Standard
-    Private StringaComboAI_v() As String
+    Private StringaComboDigitali(1) As String, StringaComboDigitaliWDB(1) As String, StringaComboAnalogici(7) As String, StringaComboDigitali_v(1) As Integer, StringaComboAnalogici_v(7) As Integer
+    Private StringaComboAI(2) As String 'Gestione Standard
+    Private StringaComboAI_v(2) As String
     Private DatiModificati As Boolean
     Private LastDeviceIndex As Integer
 
-    Private TagToRemove As ArrayList
+    Private TagToRemove As New ArrayList
     Private driverType As String
 
-    Private BTTagTypes() As String
-    Private KnxTagTypes() As String
-    Private BTSorgentiDescrizione() As String
-    Private BTSceltaConf() As String
-    Private BTSceltaConfEx() As String
-    Private BTSceltaConfVirtEx() As String
+    ' Tipi di punto per driver: i nomi che Modificariga, ControllaCampi e SaveTags trattano
+    Private BTTagTypes() As String = {"BTLUCI", "BTLUCID", "BTLUCIGR", "BTLUCIAMB", "BTAUTO", "BTAUTOGR", "BTAUTOAMB", "BTAMBIENTI", "BTSCENARI", "BTTERMZONA", "BTAMPLI", "BTSORGENTI", "BTALARM SENSORE", "BTPOWER PUNTI", "BTPOWER CORRENTE", "BTPOWER ENERGIA", "BTPOWER POTENZA", "BTPOWER TENSIONE"}
+    Private KnxTagTypes() As String = {"KNXLUCE", "KNXDIMMER", "KNXAUTO", "KNXAUTO2M", "KNXAI_FLOAT", "KNXAO_FLOAT", "KNXBYTE_AI", "KNXBYTE_AO"}
+    Private BTSorgentiDescrizione() As String = {"1", "2", "3", "4"}
+    Private BTSceltaConf() As String = {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"}
+    Private BTSceltaConfEx() As String = {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10"}
+    Private BTSceltaConfVirtEx() As String = {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15"}
     Private BTScelta255() As String
-    Private NuvoTagTypes() As String
-    Private WDBTagTypes() As String
-    Private ELTagTypes() As String 'Nuova gestione Elipse
-    Private THEBusTagTypes() As String 'Gestione THEBus
-    Private TACTagTypes() As String
-    Private AurelTagTypes() As String
-    Private BacnetTagTypes() As String 'Gestione BACnet
-    Private ZWaveTagTypes() As String 'Gestione ZWave
-    Private OWLTagTypes() As String 'Gestione OWL
-    Private EnOceanTagTypes() As String 'Gestione EnOcean
-    Private IPerAlarmTagTypes() As String 'Gestione IPerAlarm
-    Private InimAlarmsTagTypes() As String 'Gestione Inim Alarms
+    Private NuvoTagTypes() As String = {"NUVOZONA"}
+    Private WDBTagTypes() As String = {"DI", "DO", "AI", "AO", "WDB DIMMER", "WDB AUTOMATISMO", "WDB GRUPPO"}
+    Private ELTagTypes() As String = {"DI", "DO", "AI", "AO", "EL DIMMER", "EL AUTOMATISMO", "EL GRUPPO"} 'Nuova gestione Elipse
+    Private THEBusTagTypes() As String = {"DI", "DO", "AI", "AO", "DIMMER", "AUTOMATISMO", "TERMOSTATO", "SCENARIO", "GRUPPO"} 'Gestione THEBus
+    Private TACTagTypes() As String = {"DI", "DO", "AI", "AO"}
+    Private AurelTagTypes() As String = {"DI", "DO", "AI", "AO"}
+    Private BacnetTagTypes() As String = {"DI", "DO", "AI", "AO"} 'Gestione BACnet
+    Private ZWaveTagTypes() As String = {"DI", "DO", "AI", "AO"} 'Gestione ZWave
+    Private OWLTagTypes() As String = {"DI", "DO", "AI", "AO"} 'Gestione OWL
+    Private EnOceanTagTypes() As String = {"DI", "DO", "AI", "AO", "AUTO"} 'Gestione EnOcean
+    Private IPerAlarmTagTypes() As String = {"AREA", "ZONA"} 'Gestione IPerAlarm
+    Private InimAlarmsTagTypes() As String = {"AREA", "ZONA", "SENSOR"} 'Gestione Inim Alarms
 
     'Variabili gestione ZWAVE
     Private ZWaveServiceTag As String

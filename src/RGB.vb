@@ -4,8 +4,8 @@ Public Class RGB
     Public Tags As String
     Private Sub RGB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CaricaTags()
-        Me.BackColor = gBackColor
-        Me.Font = gFont
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
     End Sub
 
     Private Sub CaricaTags()

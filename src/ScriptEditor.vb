@@ -58,7 +58,7 @@ Public Class ScriptEditor
         LoadData()
         Scintilla.Lexing.Colorize()
         BackColor = stile.WindowBackColor
-        Font = DataGlobal.font_configuratore
+        Font = FontDefault
     End Sub
 
     Private Sub LoadData()
@@ -367,7 +367,7 @@ Public Class ScriptEditor
     Private ctrl_pressed As Boolean = False
 
     Private Sub Scintilla_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Scintilla.KeyDown
-        If e.KeyCode = Keys.Control Then
+        If e.KeyCode = Keys.ControlKey Then
             ctrl_pressed = True
         End If
     End Sub
@@ -376,7 +376,7 @@ Public Class ScriptEditor
     End Sub
 
     Private Sub Scintilla_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Scintilla.KeyUp
-        If e.KeyCode = Keys.Control Then
+        If e.KeyCode = Keys.ControlKey Then
             ctrl_pressed = False
         End If
 

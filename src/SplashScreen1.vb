@@ -27,8 +27,8 @@ Partial Public NotInheritable Class SplashScreen1
     Me.Left = (Screen.PrimaryScreen.WorkingArea.Width - Logo.Width) / 2
     Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Logo.Height) / 2
 
-    Me.BackColor = WFControlStyle.BackColor
-    Me.Font = WFControlStyle.Font
+    Me.BackColor = ColoreDefault
+    Me.Font = FontDefault
 
   End Sub
 End Class

@@ -5,8 +5,8 @@ Public Class TZona
 
     Private Sub Tapparella_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call CaricaTags()
-        Me.BackColor = sBGC
-        Me.Font = sFNT
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
     End Sub
 
     Private Sub CaricaTags()

@@ -13,8 +13,8 @@ Public Class Tapparella
 
     Private Sub Tapparella_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CaricaTags() 'Carica all'interno dei combo tutti i tag disponibili
-        Me.BackColor = conf.ColoreMaschere
-        Me.Font = conf.FontMaschere
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
         groupTipo.Visible = showGruppoTipo
     End Sub
     Protected Overridable Sub CaricaTags()

@@ -1,6 +1,7 @@
 Imports FarPoint.Win.Spread
 Imports System.Windows.Forms
 Imports FarPoint.Win.Spread.CellType
+Imports MultiLanguage = ZenleLin.Modulo
 
 
 

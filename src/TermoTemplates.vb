@@ -44,29 +44,29 @@ Public Class TermoTemplates
     Private Sub Traduci()
         Select Case TipoComando
             Case 80
-                Me.Text = dd("")
+                Me.Text = dd("ID_MSGTGEN103")
             Case Else
-                Me.Text = dd("")
+                Me.Text = dd("ID_MSGTGEN036")
         End Select
-        gbTemplate.Text = dd("")
-        lblTempateName.Text = dd("")
-        btnAdd.Text = dd("")
-        btnSet.Text = dd("")
-        btnClose.Text = dd("")
-        RinominaToolStripMenuItem.Text = dd("")
-        EliminaToolStripMenuItem.Text = dd("")
+        gbTemplate.Text = dd("ID_MSGTGEN037")
+        lblTempateName.Text = dd("ID_MSGTGEN038")
+        btnAdd.Text = dd("ID_MSGTGEN039")
+        btnSet.Text = dd("ID_MSGTGEN040")
+        btnClose.Text = dd("ID_MSGTGEN041")
+        RinominaToolStripMenuItem.Text = dd("ID_MSGTGEN042")
+        EliminaToolStripMenuItem.Text = dd("ID_MSGTGEN043")
     End Sub
 
 
     Private Sub btnAdd_Click(sender As Object, e As EventArgs) Handles btnAdd.Click
         If txtTemplateName.Text.Trim = "" Then
-            MsgBox(dd(""), MsgBoxStyle.Critical)
+            MsgBox(dd("ID_MSGTGEN044"), MsgBoxStyle.Critical)
             txtTemplateName.Focus()
             Exit Sub
         End If
 
         If txtTemplateName.Text.Contains(";") Then
-            MsgBox(dd(""), MsgBoxStyle.Critical)
+            MsgBox(dd("ID_MSGTGEN045"), MsgBoxStyle.Critical)
             Exit Sub
         End If
 
@@ -79,9 +79,9 @@ Public Class TermoTemplates
         Next
 
         If ritorno = True Then
-            If MsgBox(dd(""), MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
+            If MsgBox(dd("ID_MSGTGEN070"), MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                 cu.execQuery("update tbl_xparameters set val='" & SqlTesto(StringaTermo) & "' where par='" & templatetype & "' and ix1='" & SqlTesto(txtTemplateName.Text) & "'")
-                MsgBox(dd(""), MsgBoxStyle.Information)
+                MsgBox(dd("ID_MSGTGEN071"), MsgBoxStyle.Information)
             End If
 
         Else
@@ -96,11 +96,11 @@ Public Class TermoTemplates
     Private Sub btnSet_Click(sender As Object, e As EventArgs) Handles btnSet.Click
         Dim elenco As String = ""
         If ListBox1.SelectedIndices.Count <> 1 Then
-            MsgBox(dd(""), MsgBoxStyle.Critical)
+            MsgBox(dd("ID_MSGTGEN047"), MsgBoxStyle.Critical)
             Exit Sub
         End If
         elenco &= ListBox1.Items(ListBox1.SelectedIndices(0))
-        If MsgBox(dd("") & elenco, MsgBoxStyle.Critical + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+        If MsgBox(dd("ID_MSGTGEN046") & elenco, MsgBoxStyle.Critical + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Dim mydset As New DataSet
             cu.readQuery("select * from tbl_xparameters where par='" & templatetype & "' and ix1='" & SqlTesto(ListBox1.Items(ListBox1.SelectedIndices(0))) & "'", mydset)
             StringaTermo = mydset.Tables(0).Rows(0)("val")
@@ -120,7 +120,7 @@ Public Class TermoTemplates
     End Sub
     Private Sub Rinomina()
         If ListBox1.SelectedIndices.Count <= 0 Then
-            MsgBox(dd(""), MsgBoxStyle.Critical)
+            MsgBox(dd("ID_MSGTGEN049"), MsgBoxStyle.Critical)
             Exit Sub
         End If
         Dim nuovonome As String = InputBox("Nome", "Rinomina", ListBox1.Items(ListBox1.SelectedIndices(0)))
@@ -128,7 +128,7 @@ Public Class TermoTemplates
 
         Dim dset As New DataSet
         If cu.readQuery("select par from tbl_xparameters where par='" & templatetype & "' and ix1='" & SqlTesto(nuovonome) & "'", dset) > 0 Then
-            MsgBox(dd(""), MsgBoxStyle.Critical)
+            MsgBox(dd("ID_MSGTGEN048"), MsgBoxStyle.Critical)
             Exit Sub
         End If
         cu.execQuery("update tbl_xparameters set ix1='" & SqlTesto(nuovonome) & "' where par='" & templatetype & "' and ix1='" & SqlTesto(ListBox1.Items(ListBox1.SelectedIndices(0))) & "'")
@@ -137,10 +137,10 @@ Public Class TermoTemplates
 
     Private Sub Elimina()
         If ListBox1.SelectedIndices.Count <= 0 Then
-            MsgBox(dd(""), MsgBoxStyle.Critical)
+            MsgBox(dd("ID_MSGTGEN051"), MsgBoxStyle.Critical)
             Exit Sub
         End If
-        If MsgBox(dd(""), MsgBoxStyle.Critical + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+        If MsgBox(dd("ID_MSGTGEN050"), MsgBoxStyle.Critical + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             cu.execQuery("delete from tbl_xparameters where par='" & templatetype & "' and ix1='" & SqlTesto(ListBox1.Items(ListBox1.SelectedIndices(0))) & "'")
             ListBox1.Items.RemoveAt(ListBox1.SelectedIndices(0))
 
@@ -159,7 +159,7 @@ Public Class TermoTemplates
     Private Sub ListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox1.SelectedIndexChanged
         Try
             If ListBox1.SelectedIndex < 0 Then
-                MsgBox(dd(""), MsgBoxStyle.Critical)
+                MsgBox(dd("ID_MSGTGEN047"), MsgBoxStyle.Critical)
                 Exit Sub
             End If
 

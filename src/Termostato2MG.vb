@@ -15,8 +15,8 @@ Public Class Termostato2MG
     Private Sub TermostatoPlus_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call CaricaTags()
 
-        Me.BackColor = CommonConfig.BackColor
-        Me.Font = CommonConfig.Font
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
     End Sub
     '------------------------------------------------
     '           Caricamento Informazioni
@@ -28,12 +28,12 @@ Public Class Termostato2MG
         ' The same DataSet is reused, so the tables are cleared to make Tables(0) the new query
         ' result.
         ds.Tables.Clear()
-        CommonConfig.RemoteDBE.readQuery("select tbl_tags.* from tbl_tags left join tbl_devices on tbl_tags.id_device=tbl_devices.id left join tbl_driverdesc on tbl_devices.driverid=tbl_driverdesc.id where type='TERMO DUEMMEGI' and tbl_driverdesc.drivertype='10'", ds)
+        cu.readQuery("select tbl_tags.* from tbl_tags left join tbl_devices on tbl_tags.id_device=tbl_devices.id left join tbl_driverdesc on tbl_devices.driverid=tbl_driverdesc.id where type='TERMO DUEMMEGI' and tbl_driverdesc.drivertype='10'", ds)
         For Each row In ds.Tables(0).Rows
             Me.cmbTermostato.Items.Add(TD.TagDescriptionByID(row("id")))
         Next
         ds.Tables.Clear()
-        CommonConfig.RemoteDBE.readQuery("select tbl_tags.* from tbl_tags left join tbl_devices on tbl_tags.id_device=tbl_devices.id left join tbl_driverdesc on tbl_devices.driverid=tbl_driverdesc.id where type='SONDA DUEMMEGI' and tbl_driverdesc.drivertype='10'", ds)
+        cu.readQuery("select tbl_tags.* from tbl_tags left join tbl_devices on tbl_tags.id_device=tbl_devices.id left join tbl_driverdesc on tbl_devices.driverid=tbl_driverdesc.id where type='SONDA DUEMMEGI' and tbl_driverdesc.drivertype='10'", ds)
         For Each row In ds.Tables(0).Rows
             Me.cmbTR.Items.Add(TD.TagDescriptionByID(row("id")))
         Next

@@ -11,8 +11,8 @@ Public Class TermostatoPlus
     Private TD As TagDescription
     Private Sub TermostatoPlus_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CaricaTags()
-        Me.BackColor = BackGColor
-        Me.Font = MainFont
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
     End Sub
     Dim ds As New DataSet
     Private Sub CaricaTags()

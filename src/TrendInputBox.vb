@@ -11,8 +11,8 @@ Public Class TrendInputBox
         cmbTipo.DropDownStyle = ComboBoxStyle.DropDownList
         cmbTag.DropDownStyle = ComboBoxStyle.DropDownList
         cmbTipo.Items.Add("daily")
-        Me.BackColor = ConfigForm.BackColor
-        Me.Font = ConfigForm.Font
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
 
         Dim Tipo As String
         Dim tagnew As String = ""
@@ -44,11 +44,11 @@ Public Class TrendInputBox
         cmbTag.SelectedItem = tagnew
         cmbTipo.SelectedItem = Tipo
 
-        btnOk.Text = cu.RS("ID_MSGMYB0001")
-        btnCancel.Text = cu.RS("ID_MSGMYB0002")
-        Me.Text = cu.RS("ID_MSGMYB0018")
-        Label2.Text = cu.RS("ID_MSGMYB0019")
-        Label4.Text = cu.RS("ID_MSGMYB0017")
+        btnOk.Text = dd("ID_MSGMYB0001")
+        btnCancel.Text = dd("ID_MSGMYB0002")
+        Me.Text = dd("ID_MSGMYB0018")
+        Label2.Text = dd("ID_MSGMYB0019")
+        Label4.Text = dd("ID_MSGMYB0017")
     End Sub
 
     Public Sub New(ByVal Titolo As String, ByVal TestoPrompt As String, ByVal ValoreDefault As String)

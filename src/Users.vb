@@ -217,11 +217,14 @@ Public Class Users
         For Each k In htUsers.Keys
             Dim p As usr
             p = htUsers(k)
-            If p.username = txtUsername.Text Then
-                actualUser = htUsers(k)
-                Exit For
+            If p.username = txtUsername.Text And (FlagNuovo OrElse CStr(k) <> CStr(TreeView.SelectedNode.Tag)) Then
+                ErrorProvider1.SetError(txtUsername, "'username' already exists")
+                MsgBox(MSGDEV("ID_MSGTGEN048"), MsgBoxStyle.Critical)
+                Exit Sub
             End If
         Next
+        ' In modifica si aggiorna l'utente selezionato, anche se il nome e' cambiato
+        If Not FlagNuovo Then actualUser = htUsers(CStr(TreeView.SelectedNode.Tag))
         'Popolo o inzializzo i valori
         actualUser.enabled = IIf(chkNotActive.Checked, 0, 1)
         actualUser.name = txtClearName.Text

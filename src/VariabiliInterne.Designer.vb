@@ -141,9 +141,9 @@ Partial Class VariabiliInterne
         'Griglia
         '
         Me.Griglia.AllowUserToOrderColumns = True
-        Me.Griglia.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.Griglia.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.Griglia.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IDVariable, Me.Descrizione, Me.Tipo, Me.Tag, Me.BitPosition, Me.Script, Me.MinVal, Me.MaxVal, Me.DefaultValue})
+        Me.Griglia.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.Griglia.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Griglia.EditMode = System.Windows.Forms.DataGridViewEditMode.EditOnEnter
         Me.Griglia.Location = New System.Drawing.Point(4, 17)

@@ -52,7 +52,7 @@ Public Class VariabiliInterne
         CaricamentoIniziale = True
         LoadData()
         Me.BackColor = stile.WindowBackColor
-        Me.Font = stileGriglia
+        Me.Font = FontDefault
 
         Griglia.ForeColor = Color.Black
     End Sub
@@ -63,6 +63,7 @@ Public Class VariabiliInterne
     ''' </summary>
     Private Sub LoadData()
         'Carco in dsscript tutti gli script
+        dsscript.Tables.Clear()
         cu.readQuery("select * from tbl_scripts order by scriptdescription", dsscript)
 
         Dim NewRow As DataRow
@@ -237,6 +238,8 @@ Public Class VariabiliInterne
                 End If
                 '27/11/2008
                 Griglia.Rows(riga).Cells(Colonne.PuntiCollegati) = CellOrigineDatiTemplate
+                ' Mono inserisce la cella invece di sostituirla: si toglie quella vecchia
+                If .Rows(riga).Cells.Count > .ColumnCount Then .Rows(riga).Cells.RemoveAt(Colonne.PuntiCollegati + 1)
                 'Se il campo è una combombo cerco nella lista il valore precedentemente salvato
                 'Se non lo trovo è inutile  tenerlo quindi lo elimino
                 If (.Rows(riga).Cells(2).Value = "DI" Or .Rows(riga).Cells(2).Value = "DO") And _
@@ -330,7 +333,7 @@ Public Class VariabiliInterne
                 ' lower positions still valid.
                 For i As Integer = Griglia.SelectedRows.Count - 1 To 0 Step -1
                     ' The record is deleted from the database at once, without waiting for Salva.
-                    EliminaVariabile(Griglia.Rows(Griglia.SelectedRows(i).Index).Cells(Colonne.ID).Value)
+                    DeleteTagRecursive(Griglia.Rows(Griglia.SelectedRows(i).Index).Cells(Colonne.ID).Value)
                     Griglia.Rows.RemoveAt(Griglia.SelectedRows(i).Index)
                 Next
             End If
@@ -510,7 +513,7 @@ Public Class VariabiliInterne
         'Controgllo che tutte nelle colonne in cui è previsto l'input ci sia
         For i As Integer = 0 To Griglia.RowCount - 1
             If Not IsNothing(Griglia.Rows(i).Cells(Colonne.ID).Value) AndAlso Griglia.Rows(i).Cells(Colonne.ID).Value.ToString.Trim <> "" Then
-                If Not IDValido(Griglia.Rows(i).Cells(Colonne.ID).Value.ToString) Then
+                If Not IsAlphaNumeric(Griglia.Rows(i).Cells(Colonne.ID).Value.ToString) Then
                     MsgBox(dd("ID_MSGVRI0004", CStr(i + 1)), MsgBoxStyle.Critical)
                     Exit Function
                 End If
@@ -557,18 +560,18 @@ Public Class VariabiliInterne
                         Try
                             Byte.Parse(Griglia.Rows(i).Cells(Colonne.Bit).Value.ToString)
                         Catch Errore
-                            MsgBox(dd("ID_MSGBRI0008", CStr(i + 1)), MsgBoxStyle.Critical)
+                            MsgBox(dd("ID_MSGVRI0008", CStr(i + 1)), MsgBoxStyle.Critical)
                             DatiValidi = False
                             Exit Function
                         End Try
 
                         If (Byte.Parse(Griglia.Rows(i).Cells(Colonne.Bit).Value.ToString) < 0) Or _
                              (Byte.Parse(Griglia.Rows(i).Cells(Colonne.Bit).Value.ToString) > 15) Then
-                            MsgBox(dd("ID_MSGVRI0008"), MsgBoxStyle.Critical)
+                            MsgBox(dd("ID_MSGVRI0008", CStr(i + 1)), MsgBoxStyle.Critical)
                             Exit Function
                         End If
                     Else
-                        MsgBox(dd("ID_MSGVRI0009"), MsgBoxStyle.Critical)
+                        MsgBox(dd("ID_MSGVRI0009", CStr(i + 1)), MsgBoxStyle.Critical)
                         Exit Function
                     End If
                 End If

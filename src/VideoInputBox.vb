@@ -16,6 +16,7 @@ Public Class VideoInputBox
     ''' </summary>
     Public AvailableChoices As New Collections.Hashtable
     Private dstipo As New DataSet
+    Private dsdvr As New DataSet
     Private DvrDesc As String = "GalteRo DVR"
 
 #End Region
@@ -29,8 +30,8 @@ Public Class VideoInputBox
         cmbTipo.DropDownStyle = ComboBoxStyle.DropDownList
         cmbTipo.Items.Add(GetMessage("ID_MSGMYB0005"))
         cmbTipo.Items.Add(GetMessage("ID_MSGMYB0011"))
-        Me.BackColor = FormBackColor
-        Me.Font = FormFont
+        Me.BackColor = ColoreDefault
+        Me.Font = FontDefault
 
 
         Dim sStatement As String
@@ -51,7 +52,7 @@ Public Class VideoInputBox
                "where(drv.ID = dev.driverID) " & _
                "and drv.DriverType in (select DriverType from tbl_DriverType where DriverFamily = 3)"
 
-        DbHelper.readQuery(sStatement, dstipo)
+        cu.readQuery(sStatement, dstipo)
 
         For Each dr As DataRow In dstipo.Tables(0).Rows
             cmbTipo.Items.Add(dr("id"))
@@ -61,15 +62,15 @@ Public Class VideoInputBox
                "from tbl_devices dev, tbl_Driverdesc drv " & _
                "where(drv.ID = dev.driverID) " & _
                "and drv.DriverType in (select DriverType from tbl_DriverType where DriverFamily = 5)"
-        ' From here on dstipo holds only the family-5 rows read below. Both the lookup further
-        ' down and btnOk_Click search these rows.
-        dstipo.Clear()
-        DbHelper.readQuery(sStatement, dstipo)
+        ' The family-5 rows go to dsdvr, so dstipo keeps the family-3 rows that the lookup further
+        ' down and btnOk_Click search; the recorder branch of btnOk_Click searches dsdvr.
+        dsdvr.Clear()
+        cu.readQuery(sStatement, dsdvr)
         ' The recorder type appears only when at least one family-5 device exists.
-        If dstipo.Tables(0).Rows.Count > 0 Then
+        If dsdvr.Tables(0).Rows.Count > 0 Then
             cmbTipo.Items.Add(DvrDesc)
             AvailableChoices.Add(DvrDesc, New ArrayList)
-            For Each dr As DataRow In dstipo.Tables(0).Rows
+            For Each dr As DataRow In dsdvr.Tables(0).Rows
                 cmbCanale.Items.Clear()
                 cmbCanale.Items.Add(dr("id"))
                 CType(AvailableChoices(DvrDesc), ArrayList).Add(dr("id"))
@@ -200,8 +201,8 @@ Public Class VideoInputBox
             cmbCanale.SelectedItem = ar(2).ToString
             txtImgFileName.Enabled = False
         End If
-        ' With IsDemo at 0 the dialog is view-only. OK stays disabled, so only Cancel closes it.
-        If IsDemo = 0 Then
+        ' With LicUseWebcam (licence) at 0 the dialog is view-only. OK stays disabled, so only Cancel closes it.
+        If LicUseWebcam = 0 Then
             cmbCanale.Enabled = False
             txtImgFileName.Enabled = False
             cmbTipo.Enabled = False
@@ -245,7 +246,7 @@ Public Class VideoInputBox
             Valore = "http://" & userstr & txtImgFileName.Text & "/axis-cgi/jpg/image.cgi?resolution=480x360&compression=50&camera=" & cmbCanale.SelectedItem.ToString & "&refreshsec=" & cmbRefresh.SelectedItem.ToString & "&tipo=galileo"
         ElseIf cmbTipo.SelectedItem = DvrDesc Then
             Dim bFound As Boolean = False
-            For Each dr As DataRow In dstipo.Tables(0).Rows
+            For Each dr As DataRow In dsdvr.Tables(0).Rows
                 If cmbCanale.SelectedItem = dr("id") Then
                     Valore = "IDOMDVR;" & dr("id").ToString
                     bFound = True

@@ -11,7 +11,7 @@ Public Class ZWaveConfigDevices
     Private Sub ReadCfg()
         Dim client As New WebClient
         Dim Url As String
-        Url = "http://" & Common.ConnHost & "/galtero/remfcn.php?ft=zwcfg"
+        Url = "http://" & ImpostazioniCorrenti.ConnHost & "/galtero/remfcn.php?ft=zwcfg"
 
         lblInfo.Text = ""
         Dim res = ""
@@ -89,7 +89,7 @@ Public Class ZWaveConfigDevices
     Private Sub ReadRT()
         Dim client As New WebClient
         Dim Url As String
-        Url = "http://" & Common.ConnHost & "/galtero/rt.dat"
+        Url = "http://" & ImpostazioniCorrenti.ConnHost & "/galtero/rt.dat"
 
         Dim JsonSerializer As New JavaScriptSerializer
         Dim res As String

@@ -1,7 +1,7 @@
 Public Class ZWaveDevices
     Private Sub ReadCfg()
 
-        Dim strXmlcfg As String = "http://" & appFolder.ConnHost & "/galtero/remfcn.php?ft=zwcfg"
+        Dim strXmlcfg As String = "http://" & ImpostazioniCorrenti.ConnHost & "/galtero/remfcn.php?ft=zwcfg"
         Dim streventcfg As String = ""
         lblInfo.Text = ""
         Try

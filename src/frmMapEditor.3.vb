@@ -52,7 +52,7 @@ Partial Public Class frmMapEditor
             ElseIf My.Settings.ConfType.ToUpper = "TELTEBEX" Then
                 dirname = imageDirGalnenix
             Else
-                dirname = imageDirDefault32
+                dirname = path_img_luc_sma
             End If
         Else
             If My.Settings.ConfType.ToUpper = "BELBEDEX" Then
@@ -60,7 +60,7 @@ Partial Public Class frmMapEditor
             ElseIf My.Settings.ConfType.ToUpper = "TELTEBEX" Then
                 dirname = imageDirGalnenix
             Else
-                dirname = imageDirDefault
+                dirname = application_path
             End If
         End If
 
@@ -210,7 +210,7 @@ Partial Public Class frmMapEditor
             End Try
 
             ' Prefix and suffix start empty; double-clicking the icon fills them in.
-            mapparray.ControlloAggiungi(pbox.Name, mapparray.TrovaMappa(MappaAttiva), dscon.Tables(0).Rows(ControlloSelezionato).Item("idcontrollo"), dscon.Tables(0).Rows(ControlloSelezionato).Item("Descrizione"), dscon.Tables(0).Rows(ControlloSelezionato).Item("icona"), x, y, "", "")
+            mapparray.ControlloAggiungi(pbox.Name, mapparray.TrovaMappa(MappaAttiva), dscon.Tables(0).Rows(ControlloSelezionato).Item("idcontrollo"), dscon.Tables(0).Rows(ControlloSelezionato).Item("Descrizione"), dscon.Tables(0).Rows(ControlloSelezionato).Item("icona"), x, y, "", "" & dscon.Tables(0).Rows(ControlloSelezionato).Item("TipoControllo"))
 
         Catch ex As Exception
             MsgBox(dd("ID_MSGIMED019") & " " & ex.Message)
@@ -343,7 +343,7 @@ Partial Public Class frmMapEditor
 
     End Sub
 
-    Private Sub frmMapEditor_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmMapEditor_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' No save prompt when the close comes from the parent MDI form closing.
         If e.CloseReason <> CloseReason.MdiFormClosing Then
@@ -358,7 +358,7 @@ Partial Public Class frmMapEditor
     End Sub
 
 
-    Private Sub frmMapEditor_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmMapEditor_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         If e.KeyCode = Keys.Delete Then
             If Not IsNothing(selobj) Then
                 If selobj.name <> "" Then
@@ -374,7 +374,7 @@ Partial Public Class frmMapEditor
         End If
     End Sub
 
-    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Form1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Try
             ' Redraws the last handles kept in r. Before any selection r is Nothing, and the
             ' resulting exception is swallowed.

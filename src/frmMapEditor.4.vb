@@ -7,12 +7,13 @@ Partial Public Class frmMapEditor
     Private Sub CaricaInizio_1()
         Me.BackColor = stile.MdiBackColor
         stile.ImpostaGradiendMenu(ToolStrip1)
-        modify = False
+        definitoDaSalvare = False
         TraduciForm()
         PictureBox1.Size = New Size(800, 600)
-        TextBox3.Text = "Connesso a: '" & CentralControl.Server & "' Database: '" & CentralControl.Database & "' Utente: '" & CentralControl.Utente & "'"
+        TextBox3.Text = "Connesso a: '" & My.Settings.DBHost & "' Database: '" & My.Settings.DBName & "' Utente: '" & My.Settings.userDB & "'"
 
         Me.KeyPreview = True
+        curWebLang = Convert.ToInt32(LeggiParametro("Lang", "1"))
         loading = True
         PictureBox1.AllowDrop = True
         Dim ds As DataSet = New DataSet()
@@ -39,7 +40,7 @@ Partial Public Class frmMapEditor
             AggiornaControlliAmbiente()
         End If
 
-        If Not (IO.Directory.Exists(CentralControl.ftppath)) Then
+        If Not (IO.Directory.Exists(DesignApplicationPath)) Then
             ToolStripButtonParametri.Enabled = False
             ToolStripButtonTelecamere.Enabled = False
             ToolStripButtonDimensioniMappa.Enabled = False
@@ -51,7 +52,7 @@ Partial Public Class frmMapEditor
         ApriProgetto()
         Attesacaricamento = False
     End Sub
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         btnCaricaImmagine.Enabled = False
         CaricaInizio_1()
         Attesacaricamento = True
@@ -109,6 +110,15 @@ Partial Public Class frmMapEditor
 
         ImageListControlliSmall.Images.Add("Telecomando", Me.CaricaIcona("20", True))
         ImageListControlliLarge.Images.Add("Telecomando", Me.CaricaIcona("20", True))
+
+        ImageListControlliSmall.Images.Add("Video", Me.CaricaIcona("8", True))
+        ImageListControlliLarge.Images.Add("Video", Me.CaricaIcona("8", True))
+
+        ImageListControlliSmall.Images.Add("Ventilazione", Me.CaricaIcona("21", True))
+        ImageListControlliLarge.Images.Add("Ventilazione", Me.CaricaIcona("21", True))
+
+        ImageListControlliSmall.Images.Add("Trend", Me.CaricaIcona("22", True))
+        ImageListControlliLarge.Images.Add("Trend", Me.CaricaIcona("22", True))
     End Sub
 
     Private Sub ListView1_ItemDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles ListView1.ItemDrag
@@ -170,7 +180,7 @@ Partial Public Class frmMapEditor
             Exit Sub
         End If
         If risposta <> "" Then
-            modify = True
+            definitoDaSalvare = True
             For i = 0 To CentralControl.dsm.TabellaAmbienti.Rows.Count - 1
                 If CentralControl.dsm.TabellaAmbienti.Rows.Item(i).Item("descrizione").ToString.ToUpper = risposta.ToUpper Then
                     MsgBox(CentralControl.dd("ID_MSGIMED023"), MsgBoxStyle.Critical)

@@ -109,7 +109,7 @@ Partial Public Class frmMapEditor
     ''' The picture box is reset to the panel size minus a 10-pixel margin.
     ''' </summary>
     Private Sub NuovoProgetto()
-        ListMappe.Items.Clear()
+        ListMappe.DataSource = Nothing
         PictureBox1.Image = Nothing
         CurrentProject = New ProgettoGalteroMap
         PictureBox1.Controls.Clear()
@@ -120,7 +120,7 @@ Partial Public Class frmMapEditor
         ' An error while clearing the first table of DatasetBase is ignored, so the reset still
         ' completes.
         Try
-            DatasetBase.Tables(0).Clear()
+            dsProgetto.Tables(0).Clear()
         Catch ex As Exception
 
         End Try
@@ -216,7 +216,7 @@ Partial Public Class frmMapEditor
         Next
         CaricaControlliMappa()
     End Sub
-    Private Sub ParametriToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ParametriToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonParametri.Click
         Dim frmconf As New Configurazione
         frmconf.ShowDialog()
     End Sub
@@ -391,7 +391,7 @@ Partial Public Class frmMapEditor
     Private Sub frmMapEditor_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The panel extends to the status strip with a 50-pixel margin, and TextBox1 sits 3 pixels
         ' below it, sharing the width with TextBox2.
-        Panel1.Height = Me.Height - frmMain.StatusStrip1.Height - Panel1.Top - 50
+        Panel1.Height = Me.Height - My.Forms.MainForm.StatusStrip1.Height - Panel1.Top - 50
         TextBox1.Top = Panel1.Top + Panel1.Height + 3
         Panel1.Width = Me.Width - Panel1.Left - 20
         TextBox1.Width = Panel1.Width - TextBox2.Width

@@ -63,7 +63,7 @@ Partial Public Class frmMapEditor
     ''' <summary>
     ''' No New here, so lista is Nothing until assigned.
     ''' </summary>
-    Private lista As ArrayList
+    Private lista As New ArrayList
 
     ''' <summary>
     ''' Public, so it is visible outside the form. It starts as False.
@@ -93,13 +93,13 @@ Partial Public Class frmMapEditor
 
     Dim loading As Boolean
 
-    Dim dscon As DataSet
+    Dim dscon As New DataSet
 
     Dim movingmap As Boolean
 
     Dim LoadingControls As Boolean
 
-    Dim stile As Stile
+    Dim stile As New Stile
 
     Dim Attesacaricamento As Boolean
 

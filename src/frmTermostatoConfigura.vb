@@ -48,7 +48,7 @@ Public Class frmTermostatoConfigura
         ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
         Tags = StringaConfigurazione
         TipoComando = TpComando
-        curWebLang = Convert.ToInt32(GetIniValue("Lang", "1"))
+        curWebLang = Convert.ToInt32(LeggiParametro("Lang", "1"))
     End Sub
 
     Private Sub PropertyChanged(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -182,9 +182,9 @@ Public Class frmTermostatoConfigura
         i += 1
 
         If TipoComando = TipiComando.TERMOSTATO Then
-            img = Image.FromFile(My.Application.Info.DirectoryPath & "\res\img\termo_home.jpg")
+            img = Image.FromFile(My.Application.Info.DirectoryPath & "/res/img/termo_home.jpg")
         Else
-            img = Image.FromFile(My.Application.Info.DirectoryPath & "\res\img\gen_home.jpg")
+            img = Image.FromFile(My.Application.Info.DirectoryPath & "/res/img/gen_home.jpg")
         End If
 
         ImageListControlli.Images.Add(i, img)
@@ -192,7 +192,7 @@ Public Class frmTermostatoConfigura
             i += 1
 
             Try
-                img = Image.FromFile(My.Application.Info.DirectoryPath & "\res\img\termo_" & tipo.Tipo.ToLower & ".jpg")
+                img = Image.FromFile(My.Application.Info.DirectoryPath & "/res/img/termo_" & tipo.Tipo.ToLower & ".jpg")
             Catch ex As Exception
             End Try
 
@@ -255,10 +255,10 @@ Public Class frmTermostatoConfigura
             btMultiLang.Enabled = True
         End If
 
-        LannerenDBE.ApplicationDatabase.readQuery("select id,description from tbl_tags", dstags_stato_analogici)
-        LannerenDBE.ApplicationDatabase.readQuery("select id,description from tbl_tags", dstags_stato_tutti)
-        LannerenDBE.ApplicationDatabase.readQuery("select id,description from tbl_tags", dstags_comando_analogici)
-        LannerenDBE.ApplicationDatabase.readQuery("select id,description from tbl_tags", dstags_comando_tutti)
+        cu.readQuery("select id,description from tbl_tags", dstags_stato_analogici)
+        cu.readQuery("select id,description from tbl_tags", dstags_stato_tutti)
+        cu.readQuery("select id,description from tbl_tags", dstags_comando_analogici)
+        cu.readQuery("select id,description from tbl_tags", dstags_comando_tutti)
 
         'Conseguo un elemento "vuoto", da inserire nelle combobox
         Dim nrrowtagstato_analogici As DataRow = dstags_stato_analogici.Tables(0).NewRow
