@@ -1021,7 +1021,7 @@ Public Class Ambienti
         'eliminazione controlli cancellati dalla lista dei controlli
         TagX = "DELETE FROM tbl_ListaControlli WHERE IDAmbiente='" & IDMenu & "'"
         If righedaeliminare.Count > 0 Then
-            Dim righe As String = String.Join(",", righedaeliminare.ToArray(GetType(String)))
+            Dim righe As String = String.Join(",", CType(righedaeliminare.ToArray(GetType(String)), String()))
 
             TagX = TagX & " AND IDControllo not in (" & righe & ")"
         End If
@@ -1139,7 +1139,7 @@ Public Class Ambienti
                             End If
                         Next
 
-                        TagX = "INSERT INTO tbl_ListaControlli (" & String.Join(", ", c1.ToArray(GetType(String))) & ") values (" & String.Join(",", c2.ToArray(GetType(String))) & ")"
+                        TagX = "INSERT INTO tbl_ListaControlli (" & String.Join(", ", CType(c1.ToArray(GetType(String)), String())) & ") values (" & String.Join(",", CType(c2.ToArray(GetType(String)), String())) & ")"
 
                     Else
                         Dim c4 As New ArrayList
@@ -1150,7 +1150,7 @@ Public Class Ambienti
                                 c4.Add(colonnadb.Nome & "=" & "'" & Replace(Convert.ToString(colonnadb.Valore), "'", "''") & "'")
                             End If
                         Next
-                        TagX = "UPDATE tbl_ListaControlli SET " & String.Join(", ", c4.ToArray(GetType(String))) & " WHERE IDControllo = " & .Rows(i).Item("IDControllo")
+                        TagX = "UPDATE tbl_ListaControlli SET " & String.Join(", ", CType(c4.ToArray(GetType(String)), String())) & " WHERE IDControllo = " & .Rows(i).Item("IDControllo")
                     End If
                     Globale.Db.execQuery(TagX)
                 End If
@@ -1317,9 +1317,9 @@ Public Class Ambienti
         'cancella dalla tabella i punti cancellati componendo apposita istruzione sql
         'prendendo in considerazione le righe cancellate
         If righedaeliminare.Count > 0 Then
-            TagX = "DELETE FROM tbl_menu WHERE " & "IDAmbiente not in ('" & String.Join("','", righedaeliminare.ToArray(GetType(String))) & "')"
+            TagX = "DELETE FROM tbl_menu WHERE " & "IDAmbiente not in ('" & String.Join("','", CType(righedaeliminare.ToArray(GetType(String)), String())) & "')"
             Globale.Db.execQuery(TagX)
-            TagX = "DELETE FROM tbl_ListaControlli WHERE " & "IDAmbiente not in ('" & String.Join("','", righedaeliminare.ToArray(GetType(String))) & "')"
+            TagX = "DELETE FROM tbl_ListaControlli WHERE " & "IDAmbiente not in ('" & String.Join("','", CType(righedaeliminare.ToArray(GetType(String)), String())) & "')"
             Globale.Db.execQuery(TagX)
 
 

@@ -373,7 +373,7 @@ Partial Public Class frmMapEditor
 
         ' Index 0 is set only when the list has items. When called off the UI thread, the
         ' selection is posted to the form's thread with BeginInvoke.
-        If ListMappe.Items.Count > 0 Then
+        If lista.Count > 0 Then
             If ListMappe.InvokeRequired Then
                 Dim d As New SetRxTextCallback1(AddressOf PosizionaPrimo)
                 Me.BeginInvoke(d)

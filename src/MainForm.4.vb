@@ -157,7 +157,7 @@ Partial Public Class MainForm
                         End If
                     Next
 
-                    Dim ColumnsNames As String = String.Join(", ", alColumnsNoBin.ToArray(GetType(String)))
+                    Dim ColumnsNames As String = String.Join(", ", CType(alColumnsNoBin.ToArray(GetType(String)), String()))
 
                     For currentRow = 0 To myTable.Rows.Count - 1
                         Application.DoEvents()
@@ -186,7 +186,7 @@ Partial Public Class MainForm
                             alValues.Add(s)
                         Next
 
-                        Dim ValueNames As String = String.Join(", ", alValues.ToArray(GetType(String)))
+                        Dim ValueNames As String = String.Join(", ", CType(alValues.ToArray(GetType(String)), String()))
                         If myTable.TableName = "TBL_PARAMETERS" Then
                             If LCase(myTable.Rows(currentRow)("PAR").ToString) = "iid" Then
                                 ExportedId = myTable.Rows(currentRow)("VAL").ToString
@@ -249,7 +249,7 @@ Partial Public Class MainForm
                                     Dim tempStream As New MemoryStream
                                     Dim myData As New DataSet
 
-                                    ins_query = "update " & myTable.TableName.ToString & " set " & myTable.Columns(column).ColumnName & "=@bindata" & " where " & String.Join(" AND ", SqlList.ToArray(GetType(String)))
+                                    ins_query = "update " & myTable.TableName.ToString & " set " & myTable.Columns(column).ColumnName & "=@bindata" & " where " & String.Join(" AND ", CType(SqlList.ToArray(GetType(String)), String()))
 
                                     If cu.IsDirectConnection = True Then
                                         Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand = cu.GetCommand()
@@ -262,7 +262,7 @@ Partial Public Class MainForm
 
                                     Else
 
-                                        ins_query = "update " & myTable.TableName.ToString & " set " & myTable.Columns(column).ColumnName & "=? where " & String.Join(" AND ", SqlList.ToArray(GetType(String)))
+                                        ins_query = "update " & myTable.TableName.ToString & " set " & myTable.Columns(column).ColumnName & "=? where " & String.Join(" AND ", CType(SqlList.ToArray(GetType(String)), String()))
 
                                         If Not IsDBNull(myTable.Rows(currentRow)(column)) Then
                                             valueBin = CType(myTable.Rows(currentRow)(column), Byte())

@@ -217,7 +217,7 @@ Module Modulo
     Public MapTypeExists As Boolean
     Public IsAlarmReady As Boolean
 
-    Public CAWebClient As CookieAwareWebClient
+    Public CAWebClient As New CookieAwareWebClient
 
 #Region "Check Internet connection"
     ''' <summary>
@@ -1281,7 +1281,7 @@ Module Modulo
     ''' </summary>
     Public Function Traduci(ByVal ID As String, ByVal ParamArray args() As String) As String
         Dim s As String = ""
-        s = cLing.Traduci(ID)
+        If cLing IsNot Nothing Then s = cLing.Traduci(ID)
         For i As Integer = 0 To args.Length - 1
             s = s.Replace("%" & CStr(i), args(i).ToString())
         Next

@@ -56,6 +56,7 @@ Public Class NotificheAzioni
         Controls.Add(ToolBar)
         ErrorProvider.ContainerControl = Me
         ClientSize = New Size(800, 450)
+        WindowState = FormWindowState.Maximized
     End Sub
 
     Private Sub NotificheAzioni_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

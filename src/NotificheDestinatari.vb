@@ -55,6 +55,7 @@ Public Class NotificheDestinatari
         Controls.Add(ToolBar)
         ErrorProvider.ContainerControl = Me
         ClientSize = New Size(800, 450)
+        WindowState = FormWindowState.Maximized
     End Sub
 
     Private Sub NotificheDestinatari_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

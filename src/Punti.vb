@@ -428,7 +428,7 @@ Partial Public Class Punti
     Private TACTagTypes() As String = {"DI", "DO", "AI", "AO"}
     Private AurelTagTypes() As String = {"DI", "DO", "AI", "AO"}
     Private BacnetTagTypes() As String = {"DI", "DO", "AI", "AO"} 'Gestione BACnet
-    Private ZWaveTagTypes() As String = {"DI", "DO", "AI", "AO"} 'Gestione ZWave
+    Private ZWaveTagTypes() As String = {"DI", "DO", "AI", "AO", "TAG SERVIZIO"} 'Gestione ZWave
     Private OWLTagTypes() As String = {"DI", "DO", "AI", "AO"} 'Gestione OWL
     Private EnOceanTagTypes() As String = {"DI", "DO", "AI", "AO", "AUTO"} 'Gestione EnOcean
     Private IPerAlarmTagTypes() As String = {"AREA", "ZONA"} 'Gestione IPerAlarm

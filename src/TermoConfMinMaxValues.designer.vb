@@ -124,9 +124,9 @@ Partial Class TermoConfMinMaxValues
         Me.Griglia.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Griglia.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
-        Me.Griglia.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.Griglia.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.IDVariable, Me.MinVal, Me.MaxVal})
+        Me.Griglia.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.Griglia.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
         Me.Griglia.Location = New System.Drawing.Point(3, 42)
         Me.Griglia.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
         Me.Griglia.MultiSelect = False

@@ -266,6 +266,8 @@ Public Class VariabiliInterne
     Private Sub PulisciCampi()
         Griglia.Rows.Clear()
         Griglia.RowCount = 500
+        ' Nessuna cella in modifica mentre si scrivono i valori (Mono riscriverebbe la prima)
+        Griglia.CurrentCell = Nothing
     End Sub
 
 

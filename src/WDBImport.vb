@@ -53,39 +53,38 @@ Public Class WDBImport
             disp.Modelli = xDisp.GetAttribute("modelli").Split("|"c)
             disp.FixedType = xDisp.GetAttribute("fixedtype")
             disp.HybridType = xDisp.GetAttribute("hybridtype")
-            Dim x As XmlElement = xDisp.Item("ingressi")
-            If x IsNot Nothing Then
-                disp.Ingressi.tagname = x.GetAttribute("tagname") : disp.Ingressi.type = x.GetAttribute("type")
-                disp.Ingressi.UseGroup = x.GetAttribute("usegroup") : disp.Ingressi.tagnameNumber = x.GetAttribute("tagnamenumber")
-            End If
-            x = xDisp.Item("uscite")
-            If x IsNot Nothing Then
-                disp.Uscite.tagname = x.GetAttribute("tagname") : disp.Uscite.type = x.GetAttribute("type")
-                disp.Uscite.UseGroup = x.GetAttribute("usegroup") : disp.Uscite.tagnameNumber = x.GetAttribute("tagnamenumber")
-            End If
-            x = xDisp.Item("scenari")
-            If x IsNot Nothing Then
-                disp.Scenari.tagname = x.GetAttribute("tagname") : disp.Scenari.type = x.GetAttribute("type")
-                disp.Scenari.UseGroup = x.GetAttribute("usegroup") : disp.Scenari.tagnameNumber = x.GetAttribute("tagnamenumber")
-            End If
+            LeggiSezione(disp.Ingressi, xDisp.Item("ingressi"))
+            LeggiSezione(disp.Uscite, xDisp.Item("uscite"))
+            LeggiSezione(disp.Scenari, xDisp.Item("scenari"))
             schema.Dispositivi(CInt(xDisp.GetAttribute("id"))) = disp
         Next
         Return schema
     End Function
 
     ''' <summary>
-    ''' One point of a module: name and number come from the attributes the schema names, the groups
-    ''' only when the schema says the point uses them.
+    ''' A WDBIngresso, WDBUscita or WDBScenario (the same fields) from its schema element; a missing
+    ''' element leaves the defaults.
     ''' </summary>
-    Private Function NuovoPunto(ByVal x As XmlElement, ByVal tagname As String, ByVal tagnameNumber As String, ByVal useGroup As String, ByVal io As String, ByVal prefisso As String, ByVal tipo As String) As WDBDeviceToInsertInfo
+    Private Shared Sub LeggiSezione(ByVal sezione As Object, ByVal x As XmlElement)
+        If x Is Nothing Then Exit Sub
+        sezione.tagname = x.GetAttribute("tagname")
+        sezione.type = x.GetAttribute("type")
+        sezione.UseGroup = x.GetAttribute("usegroup")
+        sezione.tagnameNumber = x.GetAttribute("tagnamenumber")
+    End Sub
+
+    ''' <summary>
+    ''' One point of a module: name and number come from the attributes its schema section names,
+    ''' the groups only when the section uses them.
+    ''' </summary>
+    Private Shared Function NuovoPunto(ByVal x As XmlElement, ByVal sezione As Object, ByVal prefisso As String) As WDBDeviceToInsertInfo
         Dim p As New WDBDeviceToInsertInfo
-        p.Indirizzo = x.GetAttribute(tagnameNumber)
-        p.Nome = x.GetAttribute(tagname)
-        p.IO = io
+        p.Indirizzo = x.GetAttribute(sezione.tagnameNumber)
+        p.Nome = x.GetAttribute(sezione.tagname)
         p.PrefissoTipo = prefisso
-        p.Tipo = tipo
+        p.Tipo = sezione.type
         If x.HasAttribute("tipouscita") Then p.TipoUscita = x.GetAttribute("tipouscita")
-        If useGroup = "1" Then
+        If sezione.UseGroup = "1" Then
             For Each gr As String In x.GetAttribute("gruppi").Split(","c)
                 If gr.Trim() <> "" Then p.GruppiAppartenenza.Add(gr.Trim())
             Next
@@ -123,11 +122,11 @@ Public Class WDBImport
                 Dim dti As New WDBDeviceToInsert
                 If chkIngressi.Checked Then
                     For Each x As XmlElement In xMod.SelectNodes("ingresso")
-                        dti.Inserts.Add(NuovoPunto(x, disp.Ingressi.tagname, disp.Ingressi.tagnameNumber, disp.Ingressi.UseGroup, "I", "DI", disp.Ingressi.type))
+                        dti.Inserts.Add(NuovoPunto(x, disp.Ingressi, "DI"))
                     Next
                 End If
                 For Each x As XmlElement In xMod.SelectNodes("uscita")
-                    Dim p As WDBDeviceToInsertInfo = NuovoPunto(x, disp.Uscite.tagname, disp.Uscite.tagnameNumber, disp.Uscite.UseGroup, "O", "DO", disp.Uscite.type)
+                    Dim p As WDBDeviceToInsertInfo = NuovoPunto(x, disp.Uscite, "DO")
                     ' A module of one kind gives every output its type; a hybrid module gives its
                     ' type to the outputs configured as something else than a plain output.
                     If disp.FixedType <> "" Then
@@ -138,7 +137,7 @@ Public Class WDBImport
                     dti.Inserts.Add(p)
                 Next
                 For Each x As XmlElement In xMod.SelectNodes("scenario")
-                    dti.Inserts.Add(NuovoPunto(x, disp.Scenari.tagname, disp.Scenari.tagnameNumber, disp.Scenari.UseGroup, "S", "SC", disp.Scenari.type))
+                    dti.Inserts.Add(NuovoPunto(x, disp.Scenari, "SC"))
                 Next
                 For Each p As WDBDeviceToInsertInfo In dti.Inserts
                     For Each gr As String In p.GruppiAppartenenza

@@ -25,4 +25,12 @@ Public Class WaitForm
     Private Sub btOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btOk.Click
         Hide()
     End Sub
+
+    ''' <summary>
+    ''' Ends the wait. Shown modally, it is closed (it stays reusable): Mono gives the other
+    ''' windows back only when a dialog closes.
+    ''' </summary>
+    Public Shadows Sub Hide()
+        If Modal Then Close() Else MyBase.Hide()
+    End Sub
 End Class

@@ -5,6 +5,9 @@
 Public Class StartTests
 
     Friend Shared Function Principale() As MainForm
+        Esegui("UPDATE OR INSERT INTO TBL_PARAMETERS (PAR, VAL) VALUES ('DBVersion', '1.0.0') MATCHING (PAR)")
+        Esegui("UPDATE OR INSERT INTO TBL_PARAMETERS (PAR, VAL) VALUES ('DBECMD', '') MATCHING (PAR)")
+        Modulo.cu.CloseConnection()
         Modulo.cu = Nothing
         Global.ZenleLin.My.MySettings.Default.DBHost = "localhost"
         Modulo.cLing = New Modulo.Lingua(1)
