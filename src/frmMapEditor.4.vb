@@ -24,14 +24,14 @@ Partial Public Class frmMapEditor
 
         application_path = My.Application.Info.DirectoryPath & "\" & "skin\"
 
-        application_path = My.Application.Info.DirectoryPath & "\" & "res\map\skin"
+        application_path = IO.Path.Combine(My.Application.Info.DirectoryPath, "res", "map", "skin")
         icon_forms_folder = application_path
-        application_path = application_path & "\" & "galtero"
-        path_img_luc_sma = application_path & "\" & "32\32_"
-        path_img_luc_lar = application_path & "\" & "32U\32_"
-        path_img_scen = application_path & "\" & "32FC\32_"
-        path_img_scen_menu = application_path & "\" & "65\65_"
-        application_path = application_path & "\" & "32\32_"
+        application_path = IO.Path.Combine(application_path, "galtero")
+        path_img_luc_sma = IO.Path.Combine(application_path, "32", "32_")
+        path_img_luc_lar = IO.Path.Combine(application_path, "32U", "32_")
+        path_img_scen = IO.Path.Combine(application_path, "32FC", "32_")
+        path_img_scen_menu = IO.Path.Combine(application_path, "65", "65_")
+        application_path = IO.Path.Combine(application_path, "32", "32_")
 
         CaricaIcone()
         loading = False

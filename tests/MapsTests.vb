@@ -25,29 +25,12 @@ Public Class MapsTests
     ''' <summary>
     ''' Maps > Map editor as MainForm opens it, after File > Connect, on the job's thread. The test
     ''' host is not the program: My.Application.Info is pointed at ZenleLin, beside which the map
-    ''' icons are put.
+    ''' icons lie.
     ''' </summary>
     Private Shared Function ApriEditor() As frmMapEditor
         Dim app = GetType(Modulo).Assembly.GetType("ZenleLin.My.MyProject").GetProperty("Application", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
         Dim info As New ApplicationServices.AssemblyInfo(GetType(Modulo).Assembly)
         app.GetType().BaseType.BaseType.GetField("m_AssemblyInfo", NP).SetValue(app, info)
-        ' Under MONO_IOMAP the program finds a file by its mapped name and GDI+ opens it by the
-        ' literal one: each icon is written under both.
-        Dim cartella = info.DirectoryPath & "\" & "res\map\skin\galtero\32"
-        IO.Directory.CreateDirectory(cartella)
-        Dim dati As New IO.MemoryStream
-        Dim icona As New Bitmap(8, 8)
-        icona.Save(dati, Imaging.ImageFormat.Png)
-        For Each n In "termostato automatismi luci_on allarme allarme_area multimedia scenari rgb pic_display_analogico presa_on irrig pic_video energy telecomando vmc trend".Split(" "c)
-            Dim nome = cartella & "\32_" & n & If(n = "rgb", ".gif", ".png")
-            icona.Save(nome)
-            IO.File.WriteAllBytes(nome, dati.ToArray())
-        Next
-        ' Mono posts every WindowsFormsSynchronizationContext callback (BackgroundWorker's end) to one
-        ' control made on the first thread that used WinForms: this job's thread must own it.
-        Dim ic As New Control
-        ic.CreateControl()
-        GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, ic)
         Dim mf = StartTests.Principale()
         mf.ImpostazioniToolStripMenuItem.PerformClick()
         Messaggi.Clear()
@@ -57,11 +40,8 @@ Public Class MapsTests
     Private Shared Function Riapri(ByVal mf As MainForm) As frmMapEditor
         Clic(mf.MapEditorToolStripMenuItem)
         Application.DoEvents()
-        ' Under Mono a dialog gives the windows it disabled back only when it is closed; the wait
-        ' window is hidden: do what its closing does.
-        For Each fo As Form In Application.OpenForms
-            fo.Enabled = True
-        Next
+        ' The wait window gives the windows back when it ends.
+        Assert.True(mf.Enabled)
         Return CType(mf.MdiChildren(0), frmMapEditor)
     End Function
 

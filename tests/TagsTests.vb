@@ -14,19 +14,8 @@ Public Class TagsTests
         Modulo.TagHasExtraParams = True
     End Sub
 
-    ''' <summary>
-    ''' SuFinestra, with Mono's WinForms synchronization context bound to the job's thread: Mono
-    ''' posts every completion (the save worker's RunWorkerCompleted) to the one control it made on
-    ''' the first thread that used that context, which in a test run is not the job's.
-    ''' </summary>
     Private Shared Sub Su(job As Action, Optional risposta As DialogResult = DialogResult.OK, Optional dialoghi As Func(Of Form, DialogResult) = Nothing)
-        SuFinestra(Sub()
-                       Dim contesto As New WindowsFormsSynchronizationContext
-                       Dim c As New Control
-                       c.CreateControl()
-                       GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, c)
-                       job()
-                   End Sub, risposta, 30, dialoghi)
+        SuFinestra(job, risposta, 30, dialoghi)
     End Sub
 
     Private Shared Sub Driver(id As String, tipo As Integer, Optional porta As Integer = 9001)
