@@ -1,4 +1,3 @@
-Imports Gestione_Progetto = ZenleLin.Modulo
 ''' <summary>
 ''' Dialog that edits a semicolon-separated list of KEY:tag entries. The caller passes the saved
 ''' list to the constructor and reads Tags back after DialogResult.OK.

@@ -1,7 +1,6 @@
 Imports FarPoint.Excel
 Imports FarPoint.Win.Spread
 Imports FarPoint.Win.Spread.CellType
-Imports ThisPT = ZenleLin.Modulo
 Partial Public Class Punti
     Inherits System.Windows.Forms.Form
 

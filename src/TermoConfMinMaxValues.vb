@@ -1,7 +1,6 @@
 Imports FarPoint.Win.Spread
 Imports System.Windows.Forms
 Imports FarPoint.Win.Spread.CellType
-Imports MultiLanguage = ZenleLin.Modulo
 
 
 
