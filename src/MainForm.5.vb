@@ -249,7 +249,12 @@ Partial Public Class MainForm
         StatusStrip.Text = dd("ID_MSGMAF0082")
         ToolStripStatusLabel.Text = dd("ID_MSGMAF0083")
         StatusStrip1.Text = dd("ID_MSGMAF0084")
-        ToolStripStatusLabel1.Text = dd("ID_MSGMAF0024")
+        If cu Is Nothing Then
+            Me.Text = ConfBTN & " - " & dd("ID_MSGMAF0024")
+            ToolStripStatusLabel1.Text = dd("ID_MSGMAF0024")
+        Else
+            ImpostaTitoloForm()
+        End If
         LinguaToolStripMenuItem.Text = dd("ID_MSGMAF0086")
         GalteroMapToolStripMenuItem.Text = dd("ID_MSGMAF0092")
         MapEditorToolStripMenuItem.Text = dd("ID_MSGMAF0093")

@@ -319,6 +319,11 @@ Module Modulo
         Dim PortableMode As Boolean = False
         Dim DBBackupDestPath As String = ""
 
+        ' cLing must exist before the menu form runs, because every Traduci call goes through it;
+        ' until then Traduci returns "".
+        CodiceLingua = CInt(My.Settings.CodiceLingua)
+        cLing = New Lingua(CodiceLingua)
+
         For i = 0 To Args.Length - 1
             Select Case UCase(Args(i))
                 Case "-XDB" 'Conversione DB 
@@ -337,7 +342,7 @@ Module Modulo
                     Dim DBServerAddress As String
                     Dim Stmt() As String
 
-                    If (i + 2) > Args.Length Then
+                    If (i + 2) >= Args.Length Then
                         MsgBox("Missing par", MsgBoxStyle.OkOnly)
                         End
                     End If
@@ -349,7 +354,7 @@ Module Modulo
 
                     Dim n As Integer = CInt(Args(i))
 
-                    If (i + n) > Args.Length Then
+                    If (i + n) >= Args.Length Then
                         MsgBox("Missing par", MsgBoxStyle.OkOnly)
                         End
                     End If
@@ -427,10 +432,6 @@ Module Modulo
 
         'Lingua corrente
         DesignApplicationPath = My.Application.Info.DirectoryPath & "\" & My.Settings.PercorsoGalteroMap
-        ' cLing must exist before the menu form runs, because every Traduci call goes through it;
-        ' until then Traduci returns "".
-        CodiceLingua = CInt(My.Settings.CodiceLingua)
-        cLing = New Lingua(CodiceLingua)
 
         ' Exceptions escaping the message loop are swallowed, and the program simply ends.
         Try

@@ -13,13 +13,18 @@ Public Class WaitForm
         FormBorderStyle = FormBorderStyle.FixedDialog
         ControlBox = False
         StartPosition = FormStartPosition.CenterScreen
-        ClientSize = New Size(360, 130)
+        ClientSize = New Size(360, 156)
         labMessage.SetBounds(12, 12, 336, 60)
         imgLoading.SetBounds(164, 76, 32, 32)
         imgLoading.BackColor = Color.SteelBlue
-        btOk.SetBounds(142, 92, 76, 26)
+        btOk.SetBounds(142, 118, 76, 26)
         btOk.Text = "OK"
         Controls.AddRange(New Control() {labMessage, imgLoading, btOk})
+    End Sub
+
+    ''' <summary>The busy picture goes when the OK button comes, at the end of the job.</summary>
+    Private Sub btOk_VisibleChanged(ByVal sender As Object, ByVal e As EventArgs) Handles btOk.VisibleChanged
+        imgLoading.Visible = Not btOk.Visible
     End Sub
 
     Private Sub btOk_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btOk.Click

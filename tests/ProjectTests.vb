@@ -38,7 +38,11 @@ Public Class ProjectTests
         SuFinestra(Sub()
                        Dim f = StartTests.Principale()
                        f.ImpostazioniToolStripMenuItem.PerformClick()
+                       Dim attesa = Modulo.WaitForm
+                       Dim occupato As Boolean = True
+                       AddHandler attesa.btOk.VisibleChanged, Sub() If attesa.btOk.Visible Then occupato = attesa.imgLoading.Visible OrElse attesa.imgLoading.Bounds.IntersectsWith(attesa.btOk.Bounds)
                        f.NewToolStripMenuItem.PerformClick()
+                       Assert.False(occupato)
                        Assert.Equal(0, Conta("SELECT COUNT(*) FROM TBL_DRIVERDESC"))
                        Assert.NotEqual("Vecchio", Modulo.LeggiParametro("ProjectName", ""))
                        Assert.Contains(Modulo.LeggiParametro("ProjectName", ""), f.Text)
@@ -83,6 +87,14 @@ Public Class ProjectTests
             Assert.True(p.WaitForExit(60000))
         End Using
         Assert.Equal(2, Conta("SELECT COUNT(*) FROM TBL_DEVBLOCKS WHERE IDDEVICE = 'X'"))
+
+        ' Too few arguments: the program's own message waits for its OK instead of an exception.
+        For Each corti In {({"-DBTESTAPI", "127.0.0.1"}), ({"-DBTESTAPI", "127.0.0.1", "2", "x"})}
+            Using p = Programma(corti)
+                Assert.False(p.WaitForExit(10000))
+                p.Kill()
+            End Using
+        Next
 
         Using p = Programma("-DBTEST", dbtest, "SELECT ADDRESS FROM TBL_DEVBLOCKS ORDER BY ADDRESS")
             Assert.True(p.WaitForExit(60000))

@@ -67,17 +67,37 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub LanguageSwitchesCaptionsAndIsRemembered()
+    Public Sub LanguageSwitchesCaptionsTitleAndStateAndIsRemembered()
         SuFinestra(Sub()
                        Dim f = Principale()
                        Dim italiano = f.ConfiguraToolStripMenuItem.Text
                        f.EnglishToolStripMenuItem.PerformClick()
                        Assert.Equal("2", Global.ZenleLin.My.MySettings.Default.CodiceLingua)
                        Assert.NotEqual(italiano, f.ConfiguraToolStripMenuItem.Text)
+                       Assert.Equal(ConfBTN & " - Not Connected", f.Text)
+                       f.ImpostazioniToolStripMenuItem.PerformClick()
                        f.ItalianoToolStripMenuItem.PerformClick()
                        Assert.Equal("1", Global.ZenleLin.My.MySettings.Default.CodiceLingua)
                        Assert.Equal(italiano, f.ConfiguraToolStripMenuItem.Text)
-                   End Sub)
+                       Assert.StartsWith("Connesso a: ' localhost '", f.ToolStripStatusLabel1.Text)
+                       Assert.Contains("localhost", f.Text)
+                   End Sub, dialoghi:=Connessione())
+    End Sub
+
+    ''' <summary>Mono writes a user setting never set as an empty value unless the program keeps it.</summary>
+    <Fact>
+    Public Sub ConnectLeavesTheLanguageTheNextStartReads()
+        Dim impostazioni = Global.ZenleLin.My.MySettings.Default
+        For Each file In IO.Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "user.config", IO.SearchOption.AllDirectories)
+            If file.Contains("ZenleLin.Tests") Then IO.File.Delete(file)
+        Next
+        impostazioni.Reload()
+        SuFinestra(Sub()
+                       Dim f = Principale()
+                       f.ImpostazioniToolStripMenuItem.PerformClick()
+                   End Sub, dialoghi:=Connessione())
+        impostazioni.Reload()
+        Assert.Equal(1, CInt(impostazioni.CodiceLingua))
     End Sub
 
     <Fact>

@@ -12,6 +12,17 @@ Namespace My
             End Get
         End Property
 
+        ''' <summary>
+        ''' Mono writes a user setting that still has its default value as an empty value: each
+        ''' one read is set to itself first, so the file keeps what the next start reads.
+        ''' </summary>
+        Public Overrides Sub Save()
+            For Each v As Global.System.Configuration.SettingsPropertyValue In PropertyValues
+                v.PropertyValue = v.PropertyValue
+            Next
+            MyBase.Save()
+        End Sub
+
         <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("localhost")>
         Public Property DBHost() As String
             Get
