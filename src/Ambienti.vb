@@ -146,7 +146,7 @@ Public Class Ambienti
             GDettaglio.ActiveSheet.Rows.Count = MaxControlliPerAmbiente
         End If
         cmb = New ComboBoxCellType
-        cmb.EditorValue = EditorValue.String
+        cmb.EditorValue = EditorValue.Index
         cmb.Items = ControlliTipo
         GDettaglio.ActiveSheet.Columns(PuntiCol.Controllo).CellType = cmb
 
@@ -1491,7 +1491,7 @@ Public Class Ambienti
         Dim cmb As ComboBoxCellType
 
         cmb = New ComboBoxCellType
-        cmb.EditorValue = EditorValue.String
+        cmb.EditorValue = EditorValue.Index
         cmb.Items = AmbientiTipo
         GAmbienti.ActiveSheet.Columns(AmbientiCol.TipoAmbiente).CellType = cmb
 

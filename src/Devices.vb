@@ -128,6 +128,8 @@ Public Class Devices
         For Each c As Control In GroupBoxDettaglio.Controls
             If TypeOf c Is TextBox Then c.Text = ""
         Next
+        ' Under Mono the first -1 moves a bound list to its first item; the second clears it.
+        cmbDriver.SelectedIndex = -1
         cmbDriver.SelectedIndex = -1
         cmbComParity.Text = ""
         chkNotActive.Checked = False

@@ -34,6 +34,8 @@ Partial Public Class Punti
                     MsgBox(ML("ID_MSGPTI0003"), MsgBoxStyle.Exclamation)
                     Exit Sub
                 End If
+                ' The checks run first: a refused save shows their message, not the saved one.
+                If Not ControllaCampi(LastDeviceIndex, LastDeviceIndex) Then Exit Sub
                 ' SaveTags clears DatiModificati when it commits; the tags are then read back.
                 WorkerReset()
                 AddHandler BackWorker.DoWork, AddressOf SaveTags

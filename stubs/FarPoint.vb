@@ -589,6 +589,8 @@ Namespace FarPoint.Win.Spread
                     restore = cur
                 End If
                 grid.Rows(row).Cells(column) = cell
+                ' Mono's setter inserts the cell instead of replacing it: the old one follows it.
+                If grid.Rows(row).Cells.Count > grid.ColumnCount Then grid.Rows(row).Cells.RemoveAt(column + 1)
                 If restore IsNot Nothing Then PlaceCurrentCell(row, column)
             Catch
             Finally

@@ -102,15 +102,21 @@ Public Class RoomsTests
         Evento(f, gestore, New ToolBarButtonClickEventArgs(tb.Buttons.Cast(Of ToolBarButton).First(Function(b) CStr(b.Tag) = etichetta)))
     End Sub
 
-    ''' <summary>Picks an item of a combo cell by its text, as the user does, and raises the pick.</summary>
-    Private Shared Sub Scegli(ByVal f As Form, ByVal griglia As String, ByVal r As Integer, ByVal c As Integer, ByVal testo As String)
-        Dim s As SheetView = Foglio(f, griglia)
-        Dim ct = s.Cells(r, c).CellType
-        If ct Is Nothing Then ct = s.Columns(c).CellType
-        Dim i As Integer = Array.IndexOf(CType(ct, ComboBoxCellType).Items, testo)
-        Assert.True(i >= 0, testo & " not offered")
-        s.Cells(r, c).Value = i
-        Evento(f, griglia & "_ComboSelChange", New EditorNotifyEventArgs(r, c))
+    ''' <summary>The grid the user sees.</summary>
+    Private Shared Function Griglia(ByVal f As Form, ByVal nome As String) As DataGridView
+        Return CType(GetType(FpSpread).GetField("_grid", NP).GetValue(Ctl(f, nome)), DataGridView)
+    End Function
+
+    ''' <summary>Picks an item of a combo cell by its text in the grid's drop-down, as the user does.</summary>
+    Private Shared Sub Scegli(ByVal f As Form, ByVal nome As String, ByVal r As Integer, ByVal c As Integer, ByVal testo As String)
+        Dim g = Griglia(f, nome)
+        g.CurrentCell = g.Rows(r).Cells(c)
+        g.BeginEdit(True)
+        Dim cb = CType(g.EditingControl, ComboBox)
+        Assert.True(cb.Items.Contains(testo), testo & " not offered")
+        cb.SelectedItem = testo
+        g.EndEdit()
+        Application.DoEvents()
     End Sub
 
     Private Shared Sub Scrivi(ByVal f As Form, ByVal r As Integer, ByVal c As Integer, ByVal valore As Object)
@@ -172,6 +178,9 @@ Public Class RoomsTests
                        Assert.Equal("Sala", g.Cells(0, A_NOME).Text)
                        Scegli(f, "GAmbienti", 1, A_TIPO, "Cucina")
                        icona = g.Cells(1, 0).CellType
+                       Dim celle = Griglia(f, "GAmbienti").Rows(1).Cells
+                       Assert.IsType(Of DataGridViewImageCell)(celle(0))
+                       Assert.IsType(Of DataGridViewCheckBoxCell)(celle(A_SCEN))
                        g.Cells(1, A_NOME).Text = "Cucina nuova"
                        g.Cells(1, A_SCEN).Value = True
                        g.Cells(1, A_NOWEB).Value = True

@@ -155,6 +155,22 @@ Public Class TagsTests
         Assert.Equal("Quadro", Valore("SELECT DESCRIPTION FROM TBL_DEVICES"))
     End Sub
 
+    <Fact>
+    Public Sub DeviceNuovoSenzaDriverRifiutato()
+        Driver("DRV0", 2, 9002)
+        Impianto(1)
+        Su(Sub()
+                       Dim f As New Devices
+                       f.Show()
+                       Premi(f.ToolBar, 0)
+                       f.txtid.Text = "DEV9"
+                       f.txtDescrizione.Text = "Caldaia"
+                       Premi(f.ToolBar, 1)
+                   End Sub)
+        Assert.Equal(New String() {Traduci("ID_MSGDEV0015")}, Messaggi)
+        Assert.Equal("1", Valore("SELECT COUNT(*) FROM TBL_DEVICES"))
+    End Sub
+
     ' ---- Configure > Tags ----
 
     <Fact>
@@ -241,6 +257,7 @@ Public Class TagsTests
                        Cella(f, 0, 1).Text = ""
                        Cella(f, 0, 2).Text = "99"
                        Premi(f.ToolBar, 1)
+                       Assert.NotEqual(Traduci("ID_MSGPTI0002", "DEV1"), Modulo.WaitForm.labMessage.Text)
                    End Sub)
         Assert.Equal(New String() {Traduci("ID_MSGPTI0008", "1")}, Messaggi)
         Assert.Equal("10", Valore("SELECT ADDRESS FROM TBL_TAGS"))
