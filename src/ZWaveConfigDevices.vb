@@ -167,6 +167,8 @@ Public Class ZWaveConfigDevices
                                     ' A new row gets the button captions and an empty NewValue and
                                     ' Size.
                                     dgParameters.Rows.Add(New Object() {IdDP, Valore, "Update", "", "", "Send"})
+                                    ' Under Mono the current cell's editor stays empty when Add puts the row under it.
+                                    dgParameters.RefreshEdit()
                                 End If
 
                             Catch ex As Exception

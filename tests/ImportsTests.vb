@@ -90,6 +90,8 @@ Public Class ImportsTests
             For i = 1 To p.Length - 1
                 k.SetValue(p(i).Split("="c)(0), p(i).Split("="c)(1))
             Next
+            ' Mono writes a key to disk some seconds after a change unless flushed: regedit reads the disk.
+            k.Flush()
             k.Close()
         Next
     End Sub
@@ -218,17 +220,14 @@ Public Class ImportsTests
 
     ' ---- THE Bus ----
 
-    Private Const SchemaWdb As String = "<wdbschema><dispositivo id=""1"" modelli=""TB8IO|TB8IO2"" fixedtype="""" hybridtype=""WDB DIMMER"">" &
-        "<ingressi tagname=""nome"" type=""DI"" usegroup=""1"" tagnamenumber=""numeroIngresso""/>" &
-        "<uscite tagname=""nome"" type=""DO"" usegroup=""1"" tagnamenumber=""numeroUscita""/>" &
-        "<scenari tagname=""nome"" type=""WDB SCENARIO"" usegroup=""0"" tagnamenumber=""numeroScenario""/></dispositivo></wdbschema>"
-    Private Const ProgettoWdb As String = "<progetto><modulo modello=""TB8IO"" indirizzo=""12"">" &
+    Private Const ProgettoWdb As String = "<progetto><modulo modello=""IO"" indirizzo=""12"">" &
         "<ingresso numeroIngresso=""1"" nome=""Pulsante"" gruppi=""3""/><uscita numeroUscita=""2"" nome=""Luce"" tipouscita=""0"" gruppi=""1,3""/>" &
         "<uscita numeroUscita=""3"" nome=""Faretti"" tipouscita=""1""/><scenario numeroScenario=""1"" nome=""Notte"" gruppi=""5""/></modulo>" &
         "<modulo modello=""XX99"" indirizzo=""13""/></progetto>"
 
     Private Sub ImportaTheBus(Optional tuttiGruppi As Boolean = False)
-        Scrivi(Application.StartupPath, "WDBSchema.xml", SchemaWdb)
+        ' The schema shipped beside the program, where the form looks for it (the test host's folder).
+        Scrivi(Application.StartupPath, "WDBSchema.xml", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WDBSchema.xml")))
         Dim progetto = Scrivi("", "thebus.xml", ProgettoWdb)
         SuFinestra(Sub()
                        Dim f As New WDBImport
@@ -263,8 +262,6 @@ Public Class ImportsTests
     Private Shared Sub ZWave(server As Galtero.RuntimeServer, azione As Action(Of Punti), Optional dialoghi As Func(Of Form, DialogResult) = Nothing)
         Dispositivo("ZW1", "DRV1", 44)
         Esegui("INSERT INTO TBL_TAGS (ID, TYPE, ADDRESS, ID_DEVICE) VALUES ('ZWSRV', 'TAG SERVIZIO', '1', 'ZW1')")
-        server.NodiXml = "<root><node id=""1"" type=""Controller""/><node id=""5"" type=""Switch""/></root>"
-        server.RtJson = "{""rt"":{""ZWSRV"":""5.112.1.3$7*5.37.1.0$1""}}"
         Modulo.ImpostazioniCorrenti = New Impostazioni With {.ConnHost = server.Host}
         SuFinestra(Sub()
                        Dim f As New Punti
@@ -275,10 +272,15 @@ Public Class ImportsTests
                    End Sub, DialogResult.OK, 60, dialoghi)
     End Sub
 
+    ''' <summary>The runtime server on a nodes file as a user writes it.</summary>
+    Private Function Runtime() As Galtero.RuntimeServer
+        Return New Galtero.RuntimeServer(Scrivi("", "nodi.txt", "1 Controller" & vbLf & "5 Switch" & vbLf & "5.3 7" & vbLf))
+    End Function
+
     <Fact>
     Public Sub ZWaveLeggeLaRete()
         Dim nodi As New List(Of String)
-        Using server As New Galtero.RuntimeServer
+        Using server = Runtime()
             ZWave(server, Sub(f)
                               Assert.True(f.btnReadCfg.Visible)
                               f.btnReadCfg.PerformClick()
@@ -296,13 +298,16 @@ Public Class ImportsTests
     <Fact>
     Public Sub ZWaveConfiguraIParametriDiUnNodo()
         Dim parametri As New List(Of String)
-        Using server As New Galtero.RuntimeServer
+        Using server = Runtime()
             ZWave(server, Sub(f) f.btnZWaveConfig.PerformClick(),
                   Function(d)
                       Dim c = CType(d, ZWaveConfigDevices)
                       ' The controller (node 1) is not listed; a timer tick reads the parameters of node 5.
                       c.lvDevices.Items(0).Selected = True
-                      c.GetType().GetMethod("ReadRT", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, Nothing)
+                      ' Two timer ticks: the first one's PGET makes the service tag known to the runtime.
+                      For i = 1 To 2
+                          c.GetType().GetMethod("ReadRT", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, Nothing)
+                      Next
                       parametri.Add(c.lvDevices.Items.Count & ":" & c.dgParameters.Rows(0).Cells(0).Value & "=" & c.dgParameters.Rows(0).Cells(1).Value)
                       c.dgParameters.Rows(0).Cells(3).Value = "10"
                       c.dgParameters.Rows(0).Cells(4).Value = "1"
@@ -310,13 +315,13 @@ Public Class ImportsTests
                       Return DialogResult.OK
                   End Function)
             Assert.Equal({"1:3=7"}, parametri.ToArray())
-            Assert.Equal({"ZWSRV:PGET 5|3", "ZWSRV:PSET 5|3|10|1"}, server.Comandi.ToArray())
+            Assert.Equal({"ZWSRV:PGET 5|27", "ZWSRV:PGET 5|3", "ZWSRV:PSET 5|3|10|1"}, server.Comandi.ToArray())
         End Using
     End Sub
 
     <Fact>
     Public Sub ZWaveIncludeEdEscludeDispositivi()
-        Using server As New Galtero.RuntimeServer
+        Using server = Runtime()
             ZWave(server, Sub(f)
                               f.btnAddDevice.PerformClick()
                               f.btnDelDevice.PerformClick()
