@@ -872,7 +872,7 @@ Public Class Ambienti
             Qry = Qry & " union "
             Qry = Qry & "select distinct tc.* from TBL_TIPICOMANDO tc "
             Qry = Qry & "inner join TBL_CONTROLLOTAGCOMANDO ctc on ctc.TIPOCOMANDO=tc.ID "
-            Qry = Qry & "where tc.ID IN(6,10,30,11,15,25,58,59,84) AND tc.ID in (select tipocomando from Tbl_ControlloTagComando where tipocontrollo='" & IdTipoControllo & "') "
+            Qry = Qry & "where tc.ID IN(6,9,10,30,11,15,25,33,58,59,84) AND tc.ID in (select tipocomando from Tbl_ControlloTagComando where tipocontrollo='" & IdTipoControllo & "') "
 
             If htQueryTmp.Contains(Qry) Then
                 dsTipo = CType(htQueryTmp.Item(Qry), DataSet)

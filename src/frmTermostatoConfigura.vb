@@ -674,8 +674,8 @@ Public Class frmTermostatoConfigura
 
             Tags = valore
 
-            Me.DialogResult = Windows.Forms.DialogResult.OK
             HasModified = False
+            Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
         End If
     End Sub

@@ -319,6 +319,27 @@ Public Class RoomsTests
     End Sub
 
     <Fact>
+    Public Sub Controlli_MultimediaETermostatoDuemmegiOfferti()
+        Prepara()
+        NuovoTag("T1", "TERMO DUEMMEGI", , 10)
+        NuovoAmbiente(1, "Sala", 1, 4)
+        Dim letti As New List(Of String)
+        SuFinestra(Sub()
+                       Dim f = Apri()
+                       Dim d = Foglio(f, "GDettaglio")
+                       Scegli(f, "GDettaglio", 0, P_CTRL, CStr(Modulo.Traduci("ID_TIPCTRL6")))
+                       letti.AddRange(CType(d.Cells(0, P_CMD).CellType, ComboBoxCellType).Items)
+                       Scegli(f, "GDettaglio", 1, P_CTRL, CStr(Modulo.Traduci("ID_TIPCTRL2")))
+                       Scegli(f, "GDettaglio", 1, P_CMD, CStr(Modulo.Traduci("ID_TIPCMD29")))
+                       ' The command's own dialog, not a list of tags, fills the control.
+                       letti.Add(d.Cells(1, 12).Text & "|" & d.Cells(1, P_BTN).Locked)
+                   End Sub)
+        Assert.Contains(Traduci("ID_TIPCMD9"), letti)
+        Assert.Contains(Traduci("ID_TIPCMD33"), letti)
+        Assert.Contains("DUEMMEGI TERMOSTATO|False", letti)
+    End Sub
+
+    <Fact>
     Public Sub Controlli_Elimina()
         Prepara()
         NuovoAmbiente(1, "Sala", 1, 4)
@@ -396,7 +417,6 @@ Public Class RoomsTests
     <Fact>
     Public Sub Dialogo_Termostato2MG()
         Prepara()
-        NuovoTag("D0", "DUEMMEGI TERMOSTATO", , 10)
         NuovoTag("T1", "TERMO DUEMMEGI", , 10)
         NuovoTag("T2", "TERMO DUEMMEGI", , 10)
         NuovoTag("S1", "SONDA DUEMMEGI", , 10)
@@ -513,7 +533,6 @@ Public Class RoomsTests
     <Fact>
     Public Sub Dialogo_CartellaMusica()
         Prepara()
-        NuovoTag("MM1", "MM")
         Dim letto As String = ""
         Dim r = PulsanteTag(6, 9, "/mp3", Function(d)
                                              letto = Ctl(d, "TextBox1").Text
@@ -527,7 +546,7 @@ Public Class RoomsTests
     <Fact>
     Public Sub Dialogo_MultimediaMultipli()
         Prepara()
-        NuovoTag("MD1", "MMDM", , 19)
+        NuovoTag("MD1", "DO", , 19)
         Dim letto As String = ""
         Dim r = PulsanteTag(6, 33, "/mp3;DRV19", Function(d)
                                                     letto = Cmb(d, "cmbDevice").Text & "|" & Ctl(d, "txtDefAudioDir").Text
@@ -578,12 +597,21 @@ Public Class RoomsTests
         CType(m.Items("mnuAmbAggiungi"), ToolStripMenuItem).DropDownItems.Cast(Of ToolStripItem).First(Function(x) CStr(x.Tag) = tipo).PerformClick()
     End Sub
 
+    ''' <summary>The captions of a dialog still showing a translation key instead of a text.</summary>
+    Private Shared Function Chiavi(ByVal c As Control) As IEnumerable(Of String)
+        Dim testi = {c.Text}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) Chiavi(x)))
+        If TypeOf c Is DataGridView Then testi = testi.Concat(CType(c, DataGridView).Columns.Cast(Of DataGridViewColumn).Select(Function(x) x.HeaderText))
+        Return testi.Where(Function(t) Text.RegularExpressions.Regex.IsMatch(t, "^(TERMOCONF|COMUNI|GRAPHCONF|ID_)[0-9A-Z_]+")).ToList()
+    End Function
+
     <Fact>
     Public Sub Dialogo_TermostatoGenerico_ConSogliaMinima()
         Prepara()
         NuovoTag("T1", "AI")
         Dim letto As String = ""
+        Dim grezzi As New List(Of String)
         Dim r = PulsanteTag(2, 78, "", Function(d)
+                                          grezzi.AddRange(Chiavi(d))
                                           If TypeOf d Is TermoConfMinMaxValues Then
                                               CType(Ctl(d, "rbDynamic"), RadioButton).Checked = True
                                               Dim g = CType(Ctl(d, "Griglia"), DataGridView)
@@ -613,6 +641,9 @@ Public Class RoomsTests
                                       End Function, volte:=2)
         Assert.Equal("Soggiorno,Comfort|T1=20=5", letto)
         Assert.NotEqual("", r)
+        ' Saved, the composer closes without asking about unsaved changes.
+        Assert.Empty(Messaggi)
+        Assert.Empty(grezzi)
     End Sub
 
     <Fact>
