@@ -231,7 +231,7 @@ Partial Public Class Parametri
                     ' selection and loading continues.
                     Try
                         Lingua = par
-                        cmbLingua.SelectedValue = par.Valore
+                        cmbLingua.SelectedValue = CInt(par.Valore)
                     Catch ex As Exception
                         ' Nothing to do
                     End Try

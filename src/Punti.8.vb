@@ -68,7 +68,8 @@ Partial Public Class Punti
 
         ' The row's behaviour is chosen by the text in column 3. A type not listed here goes to
         ' the final Case Else, which closes the address and source columns.
-        Select Case Griglia.ActiveSheet.Cells(riga, 3).Text
+        ' Driver 43 shows its DIMMER and AUTOMATISMO types without the stored "WDB " prefix.
+        Select Case If(ThisPT.TypeConv(dsDev.Tables(0).Rows(RigaTree).Item("driverType"), "") = "43" AndAlso {"DIMMER", "AUTOMATISMO"}.Contains(Griglia.ActiveSheet.Cells(riga, 3).Text), "WDB ", "") & Griglia.ActiveSheet.Cells(riga, 3).Text
             '==============================
             Case "HELVAR GROUP"
                 Griglia.ActiveSheet.Cells(riga, 5).Locked = False                                       '0

@@ -117,9 +117,17 @@ Public Class ParametersTests
         impostazioni.Item("EnableChIILogoGALTERO") = "1"
         Try
             Dim skins As New List(Of String)
+            ' The skin shipped with the program, in the folder where the form looks (the test host's).
+            Dim thumbs = IO.Path.Combine(Application.StartupPath, "skin", "Default", "thumbs")
+            IO.Directory.CreateDirectory(thumbs)
+            For Each file In IO.Directory.GetFiles(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "skin", "Default", "thumbs"))
+                IO.File.Copy(file, IO.Path.Combine(thumbs, IO.Path.GetFileName(file)), True)
+            Next
             SuFinestra(Sub()
                            Dim f = ApriParametri("tabSkin")
                            skins.AddRange(f.cmbSkin.Items.Cast(Of String))
+                           f.cmbSkin.SelectedItem = "Default"
+                           Assert.NotEmpty(f.lvThumb.Items)
                            f.cmbSkin.SelectedItem = "Rosso"
                            f.imgLogoII.Image = New Bitmap(100, 30)
                            f.btnSalvaInterfaccia.PerformClick()
@@ -157,6 +165,10 @@ Public Class ParametersTests
                        Dim f = ApriParametri("TabPage5")
                        f.cmbLingua.SelectedValue = 2
                        f.cbEnableMultiLanguag.Checked = True
+                       f.btnSalvaLingua.PerformClick()
+                       ' Reopened, the stored language is shown and OK keeps it.
+                       f = ApriParametri("TabPage5")
+                       Assert.Equal("English", f.cmbLingua.Text)
                        f.btnSalvaLingua.PerformClick()
                    End Sub)
         Assert.Equal("2", Parametro("Lang"))

@@ -250,6 +250,19 @@ Public Class TagsTests
     End Sub
 
     <Fact>
+    Public Sub PuntiTheBusDimmerTieneIGruppi()
+        Impianto(43, "D1:WDB DIMMER:3:12")
+        Esegui("UPDATE TBL_TAGS SET TAGAMBIENTE = '1,2'")
+        Su(Sub()
+                       Dim f = ApriPunti()
+                       Assert.Equal("DIMMER", Cella(f, 0, 3).Text)
+                       Assert.False(Cella(f, 0, 22).Locked)
+                       Premi(f.ToolBar, 1)
+                   End Sub)
+        Assert.Equal("WDB DIMMER|1,2", Valore("SELECT TYPE || '|' || TAGAMBIENTE FROM TBL_TAGS"))
+    End Sub
+
+    <Fact>
     Public Sub PuntiSenzaNomeNonSalva()
         Impianto(1, "T1:DI:10:1")
         Su(Sub()
