@@ -1,7 +1,8 @@
 ' Stand-in for the Galtero runtime server (the web side of the home-automation runtime, reached at
 ' http://<host>/galtero/), which commands the Z-Wave controller of another machine. It listens on
 ' 127.0.0.1 (on the port given, or a free one; Host gives "127.0.0.1:port" for the connection
-' setting), serves the node list of remfcn.php?ft=zwcfg and the real-time values of rt.dat, and
+' setting), serves the node list of remfcn.php?ft=zwcfg (also its page, /galtero/, that Tools > View
+' in browser opens) and the real-time values of rt.dat, and
 ' records every service command sent through remfcn.php?ft=srvcmd as "tag:command".
 ' Both are read from the file of nodes at each request: a line "<id> <type>" a node, a line
 ' "<id>.<parameter> <value>" a configuration parameter of a node. rt.dat gives, for each service
@@ -58,7 +59,12 @@ Namespace Galtero
             Try
                 Do
                     Using client As TcpClient = listener.AcceptTcpClient()
-                        Rispondi(client.GetStream())
+                        Try
+                            Rispondi(client.GetStream())
+                        Catch ex As IO.IOException
+                            ' A missing nodes file or a dropped connection ends only this request.
+                            Console.WriteLine("error " & ex.Message)
+                        End Try
                     End Using
                 Loop
             Catch ex As Exception
@@ -86,7 +92,7 @@ Namespace Galtero
             Dim corpo As String = ""
             If percorso = "/galtero/rt.dat" Then
                 corpo = ValoriRt()
-            ElseIf percorso = "/galtero/remfcn.php" AndAlso query.ContainsKey("ft") AndAlso query("ft") = "zwcfg" Then
+            ElseIf percorso = "/galtero/" OrElse percorso = "/galtero/remfcn.php" AndAlso query.ContainsKey("ft") AndAlso query("ft") = "zwcfg" Then
                 corpo = LeggiNodi()
             ElseIf percorso = "/galtero/remfcn.php" AndAlso query.ContainsKey("ft") AndAlso query("ft") = "srvcmd" Then
                 Registra(query("tag"), query("cmd"))
