@@ -40,7 +40,7 @@ Module AppSettings
 
     ''' <summary>
     ''' Writes one row of table "Configurazione" and does nothing if the folder is missing.
-    ''' OpenDoorTagId and Control_ShowLabel have no column here, so a save leaves them out of the
+    ''' OpenDoorTagId and Control_ShowLabel have their own columns, so a save keeps them in the
     ''' file.
     ''' </summary>
     Public Sub SalvaConfig(ByVal Percorso As String)
@@ -72,6 +72,8 @@ Module AppSettings
         ds.Tables(0).Columns.Add("ShowKeyBoard")
         ds.Tables(0).Columns.Add("Thumb_ShowLabels")
         ds.Tables(0).Columns.Add("Thumb_LabelsBackgroundColorRGB")
+        ds.Tables(0).Columns.Add("OpenDoorTagId")
+        ds.Tables(0).Columns.Add("Control_ShowLabel")
         Dim dr As Data.DataRow
         dr = ds.Tables(0).NewRow
         dr.Item("DBHost") = miaDB
@@ -97,6 +99,8 @@ Module AppSettings
         dr.Item("ShowKeyBoard") = ShowKeyBoard
         dr.Item("Thumb_ShowLabels") = Thumb_ShowLabels
         dr.Item("Thumb_LabelsBackgroundColorRGB") = Thumb_LabelsBackgroundColorRGB
+        dr.Item("OpenDoorTagId") = OpenDoorTagId
+        dr.Item("Control_ShowLabel") = Control_ShowLabel
         ds.Tables(0).Rows.Add(dr)
         ' WriteXml replaces any existing config.xml in the folder.
         ds.WriteXml(Percorso & "\config.xml")
