@@ -32,6 +32,7 @@ Public Class BlocchiDispositivo
         mdlPrincipale.cu.readQuery("select * from tbl_devblocks where iddevice='" & Replace(Me.Deviceid, "'", "''") & "' order by slaveid,tagtype,address,blocksize", ds)
         'sposto i dati nella griglia 
         Dim r As Integer
+        griglia.ActiveSheet.ClearRange(0, 0, griglia.ActiveSheet.RowCount, griglia.ActiveSheet.ColumnCount, True)
         For r = 0 To ds.Tables(0).Rows.Count - 1
             If Not IsDBNull(ds.Tables(0).Rows(r).Item("slaveid")) Then griglia.ActiveSheet.Cells(r, Ecol.SlaveID).Text = ds.Tables(0).Rows(r).Item("slaveid")
             If Not IsDBNull(ds.Tables(0).Rows(r).Item("tagtype")) Then griglia.ActiveSheet.Cells(r, Ecol.Type).Text = ds.Tables(0).Rows(r).Item("tagtype")
@@ -138,6 +139,7 @@ Public Class BlocchiDispositivo
 continua:
         Next
         MsgBox(dd("ID_MSGBLD0004"))
+        DatiModificati = False
     End Sub
 
     Private Function ControllaCampi() As Boolean
@@ -213,7 +215,6 @@ continua:
                 Cancella()
             Case "SALVA"
                 Salva()
-                DatiModificati = False
             Case "ANNULLA"
                 If (MsgBox(dd("ID_MSGBLD0008"), MsgBoxStyle.Question + MsgBoxStyle.YesNo, mdlPrincipale.Moduloapplicazione) = MsgBoxResult.Yes) Then
                     CaricaDati()
