@@ -126,8 +126,8 @@ Public Class Configurazione
         If Trim(Data) = "" Then Return False
         Dim IsValid As Regex
         Dim IsMatch As Match
-        ' Any four dot-separated digit runs match, e.g. 999.0.0.1. Blank input returns False.
-        IsValid = New Regex("^[0-9]+\.[0-9]+\.[0-9]+\.[0-9]+$")
+        ' Four dot-separated octets of at most three digits, each in the range 0-255. Blank input returns False.
+        IsValid = New Regex("^((25[0-5]|2[0-4][0-9]|[01]?[0-9]?[0-9])\.){3}(25[0-5]|2[0-4][0-9]|[01]?[0-9]?[0-9])$")
         IsMatch = IsValid.Match(Data)
         If IsMatch.Success = True Then
             Return True

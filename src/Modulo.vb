@@ -1178,7 +1178,7 @@ Module Modulo
         End If
 
         Dim m As Match
-        Dim re As New Regex("^[0-9]+\.[0-9]+\.[0-9]+\.[0-9]+$")
+        Dim re As New Regex("^((25[0-5]|2[0-4][0-9]|[01]?[0-9]?[0-9])\.){3}(25[0-5]|2[0-4][0-9]|[01]?[0-9]?[0-9])$")
         m = re.Match(Data)
         If m.Success Then
             Return True
