@@ -166,7 +166,7 @@ Public Class Cryptographer
 
             Catch oException As Exception
                 Console.WriteLine("errore: " & oException.Message)
-                Exit Sub
+                Throw
             End Try
         Finally
 
