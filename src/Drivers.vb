@@ -149,7 +149,7 @@ Public Class Drivers
             ' DriverOrder now equals lastOrder, so each group gets exactly one separator; for
             ' orders 1,1,2 the list becomes 1,1,--------,2. Separators have a null DriverOrder and
             ' are skipped.
-            For idx = 0 To dsDriverType.Tables(0).Rows.Count - 1 Step 1
+            Do While idx < dsDriverType.Tables(0).Rows.Count
 
                 If (Not IsDBNull(dsDriverType.Tables(0).Rows(idx).Item("DriverOrder"))) Then
                     If (lastOrder <> dsDriverType.Tables(0).Rows(idx).Item("DriverOrder")) Then
@@ -161,7 +161,8 @@ Public Class Drivers
                     End If
                 End If
 
-            Next
+                idx += 1
+            Loop
         End If
 
         cmbDriverType.DataSource = dsDriverType.Tables(0)
@@ -201,7 +202,7 @@ Public Class Drivers
             TreeView.BeginUpdate()
             For index = 0 To dsModem.Tables(0).Rows.Count - 1
                 ' Node text is "ID - ProcessName". AggiornaRecord and Salva read the id back as
-                ' the text before the first "-", less the space, so "12 - Pump" gives "12".
+                ' the text before the first " - ", so "12 - Pump" gives "12".
                 TreeView.Nodes.Insert(index, New TreeNode(dsModem.Tables(0).Rows(index)("ID") & " - " & dsModem.Tables(0).Rows(index)("ProcessName")))
             Next
             TreeView.EndUpdate()
@@ -233,7 +234,7 @@ Public Class Drivers
         rowsCont = 0
         For Each rows In dsModem.Tables(0).Rows
             ' The comparison ignores case on both sides.
-            carattere = UCase(Mid(TreeView.SelectedNode.Text, 1, InStr(TreeView.SelectedNode.Text, "-") - 2))
+            carattere = UCase(Mid(TreeView.SelectedNode.Text, 1, InStr(TreeView.SelectedNode.Text, " - ") - 1))
             If carattere = UCase(rows("id")) Then
                 Exit For
             End If
@@ -531,7 +532,7 @@ Public Class Drivers
             TreeView.Enabled = True
             Call dataLoad()
             For j = 0 To TreeView.Nodes.Count - 1
-                If Mid(TreeView.Nodes(j).Text, 1, InStr(TreeView.Nodes(j).Text, "-") - 2) = Isave_SelectedNodX Then
+                If Mid(TreeView.Nodes(j).Text, 1, InStr(TreeView.Nodes(j).Text, " - ") - 1) = Isave_SelectedNodX Then
                     TreeView.SelectedNode = TreeView.Nodes(j)
                     Exit For
                 End If
@@ -551,9 +552,14 @@ Public Class Drivers
 
             Call cu.execQuery(sQuery2)
 
-            Istore = TreeView.SelectedNode.Index
+            Dim Isave_Id As String = txtid.Text
             dataLoad()
-            TreeView.SelectedNode = TreeView.Nodes.Item(Istore)
+            For Istore = 0 To TreeView.Nodes.Count - 1
+                If Mid(TreeView.Nodes(Istore).Text, 1, InStr(TreeView.Nodes(Istore).Text, " - ") - 1) = Isave_Id Then
+                    TreeView.SelectedNode = TreeView.Nodes(Istore)
+                    Exit For
+                End If
+            Next
 
         End If
 
