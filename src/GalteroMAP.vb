@@ -21,6 +21,7 @@ Module GalteroMAP
             cmd.CommandText = "select progetto from tbl_mappe"
             myreader = cmd.ExecuteReader(CommandBehavior.SequentialAccess)
         Catch ex As Exception
+            MsgBox("Errore in apertura progetto: " + ex.Message)
             Exit Sub
         End Try
 
@@ -32,6 +33,10 @@ Module GalteroMAP
                 MemorySetValue = myreader.GetBytes(0, 0, buffer, 0, MemorySetValue) 'Get the image as unbroken chunk.
                 str.Write(buffer, 0, MemorySetValue)
             Catch ex As Exception
+                myreader.Close()
+                str.Close()
+                MsgBox("Errore in apertura progetto: " + ex.Message)
+                Exit Sub
             End Try
         End While
         myreader.Close()
@@ -75,13 +80,15 @@ Module GalteroMAP
         For Each rowAmbiente As Data.DataRow In risultatoControlli.Tables(0).Rows
             Dim x As Double = 0
             Dim y As Double = 0
-            x = rowAmbiente.Item("location").ToString.Split(";")(0)
-            y = rowAmbiente.Item("location").ToString.Split(";")(1)
+            If rowAmbiente.Item("location").ToString <> "" Then
+                x = rowAmbiente.Item("location").ToString.Split(";")(0)
+                y = rowAmbiente.Item("location").ToString.Split(";")(1)
+            End If
             progetto.ControlloAggiungi(rowAmbiente.Item("idoggetto"), rowAmbiente.Item("ambienteid"), rowAmbiente.Item("controlloid"), rowAmbiente.Item("nome"), rowAmbiente.Item("tipo"), x, y, IIf(IsDBNull(rowAmbiente.Item("ParametriLayout")), "", rowAmbiente.Item("ParametriLayout")), rowAmbiente.Item("TipoControllo"))
         Next
 
         Try
-            Dim ctn As New FirebirdSql.Data.FirebirdClient.FbConnection(PathBase)
+            Using ctn As New FirebirdSql.Data.FirebirdClient.FbConnection(PathBase)
             ctn.Open()
             Dim dscamb As New Data.DataSet
             cu.readQuery("select id,immagine from tbl_mappeambienti", dscamb)
@@ -99,13 +106,14 @@ Module GalteroMAP
                 End If
             Next
             ctn.Close()
+            End Using
         Catch ex As Exception
             MsgBox(dd("ID_MSGIMED029") & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
 
         'Prelevo l'immagine dalla prima mappa
         Try
-            Dim ctn As New FirebirdSql.Data.FirebirdClient.FbConnection(PathBase)
+            Using ctn As New FirebirdSql.Data.FirebirdClient.FbConnection(PathBase)
             ctn.Open()
             Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand
             Dim act_ds As System.Data.DataSet = New Data.DataSet
@@ -121,6 +129,7 @@ Module GalteroMAP
                 End If
             End If
             ctn.Close()
+            End Using
         Catch ex As Exception
             MsgBox(dd("ID_MSGIMED030") & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
