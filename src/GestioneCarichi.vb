@@ -239,9 +239,9 @@ Public Class GestioneCarichi
         ' The target is the single cell DragOver last selected, not the point of release.
         Dim cr As FarPoint.Win.Spread.Model.CellRange = GrigliaUtenze.ActiveSheet.GetSelection(0)
 
-        ' Only columns after index 1 accept a drop. A drop on a name column also copies the id
+        ' Only columns after the description accept a drop. A drop on a name column also copies the id
         ' into the matching id column.
-        If cr.Column > 1 Then
+        If cr.Column > GCol2.Descrizione Then
             GrigliaUtenze.ActiveSheet.Cells(cr.Row, cr.Column).Text = ds.Tables(0).Rows(Integer.Parse(dragdrop_value))("ID") & Environment.NewLine & ds.Tables(0).Rows(Integer.Parse(dragdrop_value))("description")
 
             If cr.Column = GCol2.TagNameStato Then GrigliaUtenze.ActiveSheet.Cells(cr.Row, GCol2.TagidStato).Text = ds.Tables(0).Rows(Integer.Parse(dragdrop_value))("ID")
