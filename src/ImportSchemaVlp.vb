@@ -720,10 +720,10 @@ Public Class ImportSchemaVlp
         ' FF bytes become spaces, so with trim a name padded with FF loses the padding along
         ' with blanks. Each two-char pair becomes the character with that code, and an empty
         ' string gives "".
-        hexString = hexString.Replace("FF", "20")
         txt = ""
         For i As Integer = 1 To Len(hexString) Step 2
             bin = Mid(hexString, i, 2)
+            If bin = "FF" Then bin = "20"
             txt = txt & Chr(CInt(Val("&h" & bin)))
         Next i
         If trim = True Then txt = txt.Trim()
