@@ -72,7 +72,7 @@ Public Class MMDMInputBox
         ' Without a device the dialog stays open and Valore keeps its previous content.
         If cmbDevice.SelectedItem Is Nothing Then
             Dim msg As String = dd("ID_MSGMYB0007")
-            MsgBox(dd(msg, CStr(48)))
+            MsgBox(msg, MsgBoxStyle.Exclamation)
             Return
         End If
 
