@@ -177,8 +177,12 @@ Partial Public Class MainForm
                                     s = s.Replace(",", ".")
                                 End If
                             ElseIf myTable.Columns(colNoBin).DataType.Name = GetType(DateTime).Name Then
-                                dataRow = CDate(s)
-                                s = ("'" & dataRow.ToString("yyyy-MM-dd HH:mm:ss") & "'")
+                                If IsDBNull(myTable.Rows(currentRow)(colNoBin)) Then
+                                    s = "NULL"
+                                Else
+                                    dataRow = CDate(s)
+                                    s = ("'" & dataRow.ToString("yyyy-MM-dd HH:mm:ss") & "'")
+                                End If
                             Else
                                 s = ConvertiSeData(myTable.Rows(currentRow)(colNoBin).ToString)
 
