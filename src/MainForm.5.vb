@@ -400,7 +400,7 @@ Partial Public Class MainForm
             MsgBox(infoC)
             Dim modP As New Parameters("Skin")
             TellSkin(modP.Valore)
-            AbilitaMenu(True)
+            BeginInvoke(New System.Windows.Forms.MethodInvoker(Sub() AbilitaMenu(True)))
         Else
             If r <> "" Then
                 MsgBox(r)
