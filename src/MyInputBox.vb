@@ -6,7 +6,7 @@ Public Class MyInputBox
     Public Valore As String
 
     Private Sub MyInputBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.TextBox1.Focus()
+        Me.ActiveControl = Me.TextBox1
         Me.BackColor = ColoreDefault
         Me.Font = FontDefault
     End Sub
