@@ -31,6 +31,7 @@ Public Class MyRendererToolStrip
         End If
         Dim sb As SolidBrush = New SolidBrush(MenuBkgColor)
         e.Graphics.FillRectangle(sb, New Rectangle(New Point(0, 0), e.Item.Size))
+        sb.Dispose()
         Dim Line As Pen = New Pen(Color.Black)
         Line.Width = 1.5
         Dim CenterLine As Integer = 0
