@@ -328,6 +328,11 @@ Partial Public Class NotificheRegole
 
         Dim qry As String = ""
 
+        If IsNothing(TreeView.SelectedNode) Then
+            MsgBox(dd("ID_MSGRAZ0018"), MsgBoxStyle.Exclamation, TitoloApp)
+            Exit Sub
+        End If
+
         'Costruzione query di aggiornamento
         cu.execQuery("delete from tbl_eventrules where tagid='" & Replace(CStr(TreeView.SelectedNode.Tag), "'", "''") & "'")
         ' Rows up to the last one holding data are visited. Cleared rows in between have no action
@@ -468,9 +473,10 @@ Partial Public Class NotificheRegole
                 If MsgBox(dd("ID_MSGRAZ0025"), MsgBoxStyle.YesNo + MsgBoxStyle.Question, TitoloApp) = MsgBoxResult.Yes Then
                     FlagNuovo = False
                     TreeView.Enabled = True
+                    dataLoad(Filtro)
                     If dsModem.Tables(0).Rows.Count > 0 Then
-                        ' Reselecting the node that is already selected raises no AfterSelect, so
-                        ' the reload is called explicitly.
+                        ' The reload is also called explicitly, in case selecting the node raises
+                        ' no AfterSelect.
                         TreeView.SelectedNode = TreeView.Nodes(0)
                         AggiornaRecord()
                         StatoBarra(Me.ToolBar, 0)
@@ -557,7 +563,7 @@ Partial Public Class NotificheRegole
 
     Private Sub ToolBar2_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar2.ButtonClick
 
-        If MsgBox("Tutte le regole per il tag verranno eliminate.Procedere?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.Yes Then
+        If Not IsNothing(TreeView.SelectedNode) AndAlso MsgBox("Tutte le regole per il tag verranno eliminate.Procedere?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical) = MsgBoxResult.Yes Then
             ' Removes every rule of the selected tag at once, without going through Salva.
             cu.execQuery("delete from tbl_eventrules where tagid='" & Replace(CStr(TreeView.SelectedNode.Tag), "'", "''") & "'")
             AggiornaRecord()
@@ -641,20 +647,19 @@ Partial Public Class NotificheRegole
         Dim idaction As String = dsazioni.Tables(0).Rows(Griglia.ActiveSheet.Cells(Riga, 1).Value)("ACTTYPE")
         If idaction = "ALARM" Then
 
-            ' Locked is set on the whole column while the colour is set per row, so the row
-            ' updated last decides whether any row can edit the alarm cells.
-            Griglia.ActiveSheet.Columns(ECol.AlarmAuto).Locked = False
+            ' Locked and the colour are both set per row.
+            Griglia.ActiveSheet.Cells(Riga, ECol.AlarmAuto).Locked = False
             Griglia.ActiveSheet.Cells(Riga, 5).BackColor = GridColorEnabled
 
-            Griglia.ActiveSheet.Columns(ECol.AlarmDescription).Locked = False
+            Griglia.ActiveSheet.Cells(Riga, ECol.AlarmDescription).Locked = False
             Griglia.ActiveSheet.Cells(Riga, ECol.AlarmDescription).BackColor = GridColorEnabled
 
 
         Else
-            Griglia.ActiveSheet.Columns(ECol.AlarmAuto).Locked = True
+            Griglia.ActiveSheet.Cells(Riga, ECol.AlarmAuto).Locked = True
             Griglia.ActiveSheet.Cells(Riga, ECol.AlarmAuto).BackColor = GridColorDisabled
 
-            Griglia.ActiveSheet.Columns(ECol.AlarmDescription).Locked = True
+            Griglia.ActiveSheet.Cells(Riga, ECol.AlarmDescription).Locked = True
             Griglia.ActiveSheet.Cells(Riga, ECol.AlarmDescription).BackColor = GridColorDisabled
 
         End If
