@@ -44,7 +44,10 @@ Partial Public Class Parametri
             qSelect = "INSERT into Tbl_FixedImages (ID) VALUES('" & "MapImgLogo" & "')"
             cu.execQuery(qSelect)
 
-            Dim img() As Byte = ImageToByte(Me.imgMapLogo.Image.Clone)
+            Dim img() As Byte
+            Using imgCopy As System.Drawing.Image = CType(Me.imgMapLogo.Image.Clone, System.Drawing.Image)
+                img = ImageToByte(imgCopy)
+            End Using
             ' A direct connection uses a named Firebird parameter. Otherwise the bytes go through
             ' cu.execQueryVar with a positional "?".
             If cu.IsDirectConnection Then
@@ -107,7 +110,10 @@ Partial Public Class Parametri
                 Next
 
 
-                Dim img() As Byte = ImageToByte(Me.imgLogoII.Image.Clone)
+                Dim img() As Byte
+                Using imgCopy As System.Drawing.Image = CType(Me.imgLogoII.Image.Clone, System.Drawing.Image)
+                    img = ImageToByte(imgCopy)
+                End Using
 
                 Dim conString As String = ""
                 conString = cu.GetConnString
@@ -170,7 +176,7 @@ Partial Public Class Parametri
         Try
 
             ' Both lists are cleared together, and images are added in the same order as items.
-            ' This keeps each item's image index t pointing at its own thumbnail.
+            ' This keeps each item's image index pointing at its own thumbnail.
             ilThumbs.Images.Clear()
 
             lvThumb.Items.Clear()
@@ -180,8 +186,14 @@ Partial Public Class Parametri
             If Not IsNothing(filesList) Then
 
                 For t As Integer = 0 To filesList.GetLength(0) - 1
-                    ilThumbs.Images.Add(System.Drawing.Image.FromFile(filesList(t)))
-                    Dim lvi As New ListViewItem(FileName(filesList(t)), t)
+                    Try
+                        Using src As System.Drawing.Image = System.Drawing.Image.FromFile(filesList(t))
+                            ilThumbs.Images.Add(New System.Drawing.Bitmap(src))
+                        End Using
+                    Catch ex As Exception
+                        Continue For
+                    End Try
+                    Dim lvi As New ListViewItem(FileName(filesList(t)), ilThumbs.Images.Count - 1)
                     ' The full path is kept in Tag so that selecting an item can load the preview.
                     lvi.Tag = filesList(t)
                     lvThumb.Items.Add(lvi)
@@ -200,7 +212,11 @@ Partial Public Class Parametri
 
     Private Sub lvThumb_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvThumb.SelectedIndexChanged
         If lvThumb.SelectedItems.Count > 0 Then
-            pbPreviewSkin.Image = System.Drawing.Image.FromFile(lvThumb.SelectedItems(0).Tag)
+            Dim oldPreview As System.Drawing.Image = pbPreviewSkin.Image
+            Using src As System.Drawing.Image = System.Drawing.Image.FromFile(lvThumb.SelectedItems(0).Tag)
+                pbPreviewSkin.Image = New System.Drawing.Bitmap(src)
+            End Using
+            If oldPreview IsNot Nothing Then oldPreview.Dispose()
         End If
 
     End Sub
@@ -350,20 +366,24 @@ Partial Public Class Parametri
 
                 ' Check this file stream isn't null.
                 If Not (myStream Is Nothing) Then
-                    Dim logoImg As Image
-                    logoImg = Image.FromStream(myStream)
+                    Try
+                        Using logoImg As Image = Image.FromStream(myStream)
 
-                    ' Map logos are limited to 220 by 50 pixels. Larger images are rejected and
-                    ' the current one is kept.
-                    If logoImg.Height > 50 Or logoImg.Width > 220 Then
-                        MessageBox.Show(dd("ID_MSGPRT0027"))
-                    Else
+                            ' Map logos are limited to 220 by 50 pixels. Larger images are rejected and
+                            ' the current one is kept.
+                            If logoImg.Height > 50 Or logoImg.Width > 220 Then
+                                MessageBox.Show(dd("ID_MSGPRT0027"))
+                            Else
 
-                        Me.imgMapLogo.Image = logoImg
+                                Me.imgMapLogo.Image = New Bitmap(logoImg)
 
-                    End If
-
-                    myStream.Close()
+                            End If
+                        End Using
+                    Catch ex As Exception
+                        MessageBox.Show("Cannot read file from disk. Error: " & ex.Message)
+                    Finally
+                        myStream.Close()
+                    End Try
                 End If
             End Try
 
@@ -373,7 +393,10 @@ Partial Public Class Parametri
     Private Sub btMappeColorChooser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btMappeColorChooser.Click
         ' An empty box skips FromHtml, and the dialog opens on its previous colour.
         If Me.txtMappeColor.Text <> "" Then
-            Me.ColorDialog1.Color = ColorTranslator.FromHtml(Me.txtMappeColor.Text)
+            Try
+                Me.ColorDialog1.Color = ColorTranslator.FromHtml(Me.txtMappeColor.Text)
+            Catch ex As Exception
+            End Try
         End If
 
 
@@ -404,19 +427,23 @@ Partial Public Class Parametri
 
                 ' Check this file stream isn't null.
                 If Not (myStream Is Nothing) Then
-                    Dim logoImg As Image
-                    logoImg = Image.FromStream(myStream)
+                    Try
+                        Using logoImg As Image = Image.FromStream(myStream)
 
-                    ' This logo has a smaller limit of 120 by 40 pixels.
-                    If logoImg.Height > 40 Or logoImg.Width > 120 Then
-                        MessageBox.Show(dd("ID_MSGPRT0027"))
-                    Else
+                            ' This logo has a smaller limit of 120 by 40 pixels.
+                            If logoImg.Height > 40 Or logoImg.Width > 120 Then
+                                MessageBox.Show(dd("ID_MSGPRT0027"))
+                            Else
 
-                        Me.imgLogoII.Image = logoImg
+                                Me.imgLogoII.Image = New Bitmap(logoImg)
 
-                    End If
-
-                    myStream.Close()
+                            End If
+                        End Using
+                    Catch ex As Exception
+                        MessageBox.Show("Cannot read file from disk. Error: " & ex.Message)
+                    Finally
+                        myStream.Close()
+                    End Try
                 End If
             End Try
 
@@ -631,6 +658,7 @@ Partial Public Class Parametri
                     End Try
 
                 End While
+                myStream.Close()
 
                 ' This message is shown even after an error or a short line has stopped the import
                 ' early.
