@@ -17,8 +17,8 @@ Partial Public Class Parametri
                         Dim rigabuf As String = ""
                         Dim txttmp As String = sfd.FileName
                         ' The extension is added only when ".csv" appears nowhere in the path,
-                        ' compared case-sensitively.
-                        If Not txttmp.Contains(".csv") Then txttmp = txttmp + ".csv"
+                        ' compared without regard to case.
+                        If Not txttmp.ToLowerInvariant().Contains(".csv") Then txttmp = txttmp + ".csv"
                         ' False overwrites any existing file instead of appending.
                         Dim sw As New StreamWriter(txttmp, False)
 
