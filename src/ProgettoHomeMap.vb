@@ -46,7 +46,7 @@ Public Class ProgettoHomeMap
                             Try
                                 ' Walks backwards so RemoveAt does not shift rows not yet visited.
                                 For i As Integer = TabellaLabels.Rows.Count - 1 To 0 Step -1
-                                    If TabellaLabels.Rows(i).Item("IDAmbiente") = ID Then
+                                    If TabellaLabels.Rows(i).Item("FloorID") = ID Then
                                         TabellaLabels.Rows.RemoveAt(i)
                                     End If
                                 Next
@@ -265,7 +265,7 @@ Public Class ProgettoHomeMap
                 TabellaFloors.Rows.RemoveAt(i)
                 ' Lo inserisco nella posizione corretta del DatatTable
                 If Su Then
-                    TabellaFloors.Rows.InsertAt(newrow, i - 1)
+                    TabellaFloors.Rows.InsertAt(newrow, Math.Max(i - 1, 0))
                 Else
                     ' Indexes are checked after the removal. With 3 floors, moving index 1 down
                     ' leaves 2 rows, 2 > 1, so the row is appended at index 2.
@@ -291,7 +291,7 @@ Public Class ProgettoHomeMap
                         If Su Then
                             ' The image entry moves one step in the same direction as the floor
                             ' row.
-                            ListaImmagini.Insert(d - 1, newimgobj)
+                            ListaImmagini.Insert(Math.Max(d - 1, 0), newimgobj)
                         Else
                             If d + 1 > ListaImmagini.Count - 1 Then
                                 ListaImmagini.Add(newimgobj)
