@@ -430,7 +430,7 @@ Partial Public Class Punti
                                 Return False
                             End If
                             Dim patGruppo As String = ""
-                            patGruppo = "\d{1,3}$"
+                            patGruppo = "^\d{1,3}$"
                             Dim rexGruppo As New System.Text.RegularExpressions.Regex(patGruppo)
                             Dim mtchGruppo As Match = rexGruppo.Match(Griglia.ActiveSheet.Cells(xx, 2).Text)
                             If Not mtchGruppo.Success Then
