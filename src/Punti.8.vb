@@ -205,7 +205,7 @@ Partial Public Class Punti
 
                     Case "25", "26", "43"
                         Griglia.ActiveSheet.Cells(riga, 22).Locked = False      'Address destinazione
-                        Griglia.ActiveSheet.Cells(riga, 21).BackColor = ColorEnabled
+                        Griglia.ActiveSheet.Cells(riga, 22).BackColor = ColorEnabled
                         Griglia.ActiveSheet.Cells(riga, 23).Locked = False
                         If Griglia.ActiveSheet.Cells(riga, 3).Text = "DO" Then
                             ' The current column 41 value is read before the cell is turned into a
@@ -234,7 +234,7 @@ Partial Public Class Punti
                     ' for digital types.
                     Case "38"
                         Griglia.ActiveSheet.Cells(riga, 22).Locked = False      'Address destinazione
-                        Griglia.ActiveSheet.Cells(riga, 21).BackColor = ColorEnabled
+                        Griglia.ActiveSheet.Cells(riga, 22).BackColor = ColorEnabled
                         Griglia.ActiveSheet.Cells(riga, 23).Locked = False
                         Griglia.ActiveSheet.Cells(riga, 25).Locked = False      'POL POP
                         Griglia.ActiveSheet.Cells(riga, 25).BackColor = ColorEnabled
