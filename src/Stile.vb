@@ -90,11 +90,15 @@ Public Class Stile
         'controlla menustrip form di stato
         Dim currentImage As New Bitmap(stripMenu.Width, stripMenu.Height)
         Dim X As Graphics = Graphics.FromImage(currentImage)
-        X.FillRectangle(New System.Drawing.Drawing2D.LinearGradientBrush(stripMenu. _
+        Using pennello As New System.Drawing.Drawing2D.LinearGradientBrush(stripMenu. _
         ClientRectangle, GradientColor1, GradientColor2, System.Drawing.Drawing2D. _
-        LinearGradientMode.Vertical), stripMenu.ClientRectangle)
+        LinearGradientMode.Vertical)
+            X.FillRectangle(pennello, stripMenu.ClientRectangle)
+        End Using
+        Dim vecchiaImmagine As Image = stripMenu.BackgroundImage
         stripMenu.BackgroundImage = currentImage
-        ' Only the Graphics is released, because the bitmap stays in use as BackgroundImage.
+        If vecchiaImmagine IsNot Nothing AndAlso vecchiaImmagine IsNot currentImage Then vecchiaImmagine.Dispose()
+        ' The new bitmap is not released, because it stays in use as BackgroundImage.
         X.Dispose()
     End Sub
 
