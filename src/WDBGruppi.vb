@@ -97,7 +97,7 @@ Public Class WDBGruppi
                 ' Empty boxes never count as duplicates, and this check runs for every driver
                 ' type.
                 If GroupArray(i).text <> "" And GroupArray(n).text <> "" Then
-                    If GroupArray(i).text = GroupArray(n).text Then
+                    If (Byte.TryParse(CStr(GroupArray(i).text), xi) AndAlso Byte.TryParse(CStr(GroupArray(n).text), xn) AndAlso xi = xn) OrElse CStr(GroupArray(i).text).Trim = CStr(GroupArray(n).text).Trim Then
                         MsgBox("Errore gruppi duplicati")
                         Return False
                     End If
