@@ -263,8 +263,8 @@ Public Class ZWaveConfigDevices
                 ' PSET node|parameter|NewValue|Size, taken from columns 3 and 4.
                 pcmd = "PSET " & NodeID & "|" & _
                     dgParameters.Rows(e.RowIndex).Cells(0).Value.ToString() & "|" & _
-                     dgParameters.Rows(e.RowIndex).Cells(3).Value.ToString() & "|" & _
-                     dgParameters.Rows(e.RowIndex).Cells(4).Value.ToString()
+                     Convert.ToString(dgParameters.Rows(e.RowIndex).Cells(3).Value) & "|" & _
+                     Convert.ToString(dgParameters.Rows(e.RowIndex).Cells(4).Value)
                 My.Forms.fmCmd.SendServiceCmd(System.Web.HttpUtility.UrlEncode(pcmd), ServiceTag)
             End If
 
