@@ -39,7 +39,7 @@ Public Class ZWaveDevices
             End If
             lvDevices.Refresh()
         Catch ex As Exception
-            MsgBox("Exception: " & ex.Message)
+            lblInfo.Text = "Exception: " & ex.Message
         End Try
     End Sub
 
