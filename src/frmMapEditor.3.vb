@@ -148,10 +148,9 @@ Partial Public Class frmMapEditor
             pbox.Height = 32
             pbox.BackColor = Color.Gray
             Dim a As MainForm = Me.ParentForm
-            ' DragEventArgs gives screen coordinates, so the drop point is shifted by the splitter
-            ' distance, panel top, menu strip height and fixed offsets. Changing any of these
-            ' layouts moves where a dropped icon lands.
-            pbox.Location = New Point((e.X - Me.SplitContainer1.SplitterDistance - 22), (e.Y - Me.Panel1.Top - a.stripMenu.Height - 65))
+            ' DragEventArgs gives screen coordinates, so the drop point is converted to the map's
+            ' client coordinates.
+            pbox.Location = PictureBox1.PointToClient(New Point(e.X, e.Y))
 
 
             '-----------------------------
@@ -254,6 +253,7 @@ Partial Public Class frmMapEditor
         ' the pointer's drift from this point, which keeps the grab point under the cursor.
         mousetop = e.Y
         mouseleft = e.X
+        selobj = sender
     End Sub
 
     Public Sub mmove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -312,6 +312,7 @@ Partial Public Class frmMapEditor
         r(3).Height = 6
 
         picGraph.FillRectangles(Brushes.Black, r)
+        picGraph.Dispose()
 
         ' From here on, Delete and dragging act on this icon.
         selobj = sender
@@ -378,8 +379,9 @@ Partial Public Class frmMapEditor
         Try
             ' Redraws the last handles kept in r. Before any selection r is Nothing, and the
             ' resulting exception is swallowed.
-            Dim picGraph As Graphics = PictureBox1.CreateGraphics
-            picGraph.FillRectangles(Brushes.Black, r)
+            Using picGraph As Graphics = PictureBox1.CreateGraphics
+                picGraph.FillRectangles(Brushes.Black, r)
+            End Using
         Catch ex As Exception
 
         End Try
