@@ -747,6 +747,16 @@ Public Class ParametersTests
     End Sub
 
     <Fact>
+    Public Sub NotificheRegole_SenzaTagIlSalvataggioAvvisa()
+        Svuota("TBL_EVENTRULES", "TBL_TAGS")
+        SuFinestra(Sub()
+                       Dim f = Apri(New NotificheRegole)
+                       Premi(f.ToolBar, "SALVA")
+                   End Sub)
+        Assert.Equal({dd("ID_MSGRAZ0018")}, Messaggi)
+    End Sub
+
+    <Fact>
     Public Sub NotificheAzioni_NuovaAzioneSalvata()
         PreparaRegole()
         Dim nodi As Integer

@@ -115,6 +115,23 @@ Public Class TagsTests
         Assert.Equal("1", Valore("SELECT COUNT(*) FROM TBL_DRIVERDESC"))
     End Sub
 
+    <Fact>
+    Public Sub DriverConTrattinoModificatoRestaScelto()
+        Driver("A-1", 1)
+        Driver("B1", 1, 9002)
+        Dim mostrati As String = Nothing
+        Su(Sub()
+                       Dim f As New Drivers
+                       f.Show()
+                       mostrati = f.txtid.Text
+                       f.txtProcessName.Text = "Zona"
+                       Premi(f.ToolBar, 1)
+                       mostrati &= "|" & f.txtid.Text & "|" & f.TreeView.SelectedNode.Text
+                   End Sub, DialogResult.Yes)
+        Assert.Equal("A-1|A-1|A-1 - Zona", mostrati)
+        Assert.Equal("Zona", Valore("SELECT PROCESSNAME FROM TBL_DRIVERDESC WHERE ID = 'A-1'"))
+    End Sub
+
     ' ---- Configure > Devices ----
 
     <Fact>
@@ -425,6 +442,20 @@ Public Class TagsTests
                        Premi(f.ToolBar, 1)
                    End Sub)
         Assert.Equal("DI100,AI100", Valore("SELECT LIST(TAGTYPE || ADDRESS) FROM (SELECT * FROM TBL_DEVBLOCKS ORDER BY TAGTYPE DESC)"))
+    End Sub
+
+    <Fact>
+    Public Sub BlocchiAnnullaToglieLeRigheNonSalvate()
+        Impianto(1)
+        Esegui("INSERT INTO TBL_DEVBLOCKS (IDDEVICE, SLAVEID, TAGTYPE, ADDRESS, BLOCKSIZE) VALUES ('DEV1', '1', 'DI', 100, 10)")
+        Su(Sub()
+                       Dim f As New BlocchiDispositivo("DEV1", "Quadro")
+                       f.Show()
+                       Blocchi(f, {"1", "DI", "100", "10"}, {"1", "AI", "200", "5"})
+                       Premi(f.ToolBar, 2)
+                       Premi(f.ToolBar, 1)
+                   End Sub, DialogResult.Yes)
+        Assert.Equal("DI100", Valore("SELECT LIST(TAGTYPE || ADDRESS) FROM TBL_DEVBLOCKS"))
     End Sub
 
     <Fact>
