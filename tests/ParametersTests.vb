@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports FarPoint.Win.Spread
 
 ''' <summary>
-''' Parameters, script editor, internal variables, users and notifications (issue 7): each form is
+''' Parameters, script editor, internal variables, users and notifications: each form is
 ''' opened as MainForm opens it, driven through its buttons, and checked on the database.
 ''' </summary>
 <Collection("db")>
