@@ -17,7 +17,7 @@ Namespace FarPoint.Win
 End Namespace
 
 Namespace FarPoint.Excel
-    ' Punti.8.vb imports this namespace but uses nothing from it.
+    ' Punti.Modificariga.vb imports this namespace but uses nothing from it.
     Public NotInheritable Class ExcelSupport
         Private Sub New()
         End Sub
