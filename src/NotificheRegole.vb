@@ -4,8 +4,7 @@ Imports System.Text.RegularExpressions
 
 Partial Public Class NotificheRegole
     ''' <summary>
-    ''' Members follow the grid's column order. The code also uses the literal indexes 0 to 5 for
-    ''' the same columns, so both must change together.
+    ''' Members follow the grid's column order.
     ''' </summary>
     Enum ECol
         RuleId
@@ -86,10 +85,10 @@ Partial Public Class NotificheRegole
         GroupBoxDettaglio.BackColor = stileCorrente.WindowBackColor
         GroupBoxElencoUtenti.BackColor = stileCorrente.WindowBackColor
 
-        Griglia.ActiveSheet.Columns(0).Label = dd("ID_MSGRAZ0009")
-        Griglia.ActiveSheet.Columns(1).Label = dd("ID_MSGRAZ0010")
-        Griglia.ActiveSheet.Columns(2).Label = dd("ID_MSGRAZ0011")
-        Griglia.ActiveSheet.Columns(3).Label = dd("ID_MSGRAZ0012")
+        Griglia.ActiveSheet.Columns(ECol.RuleId).Label = dd("ID_MSGRAZ0009")
+        Griglia.ActiveSheet.Columns(ECol.RuleAction).Label = dd("ID_MSGRAZ0010")
+        Griglia.ActiveSheet.Columns(ECol.Ruleoperator).Label = dd("ID_MSGRAZ0011")
+        Griglia.ActiveSheet.Columns(ECol.RuleValue).Label = dd("ID_MSGRAZ0012")
 
         FlagNuovo = False
         StatoBarra(Me.ToolBar, 0)
@@ -119,7 +118,7 @@ Partial Public Class NotificheRegole
             ComboBoxCellType1.Items = strList
         End If
 
-        Griglia.ActiveSheet.Columns(1).CellType = ComboBoxCellType1
+        Griglia.ActiveSheet.Columns(ECol.RuleAction).CellType = ComboBoxCellType1
 
         Dim ComboBoxCellType2 As New FarPoint.Win.Spread.CellType.ComboBoxCellType
         ComboBoxCellType2.EditorValue = FarPoint.Win.Spread.CellType.EditorValue.Index
@@ -141,7 +140,7 @@ Partial Public Class NotificheRegole
             Dim strList(0) As String
             ComboBoxCellType2.Items = strList
         End If
-        Griglia.ActiveSheet.Columns(2).CellType = ComboBoxCellType2
+        Griglia.ActiveSheet.Columns(ECol.Ruleoperator).CellType = ComboBoxCellType2
         ' The combo lists and lookup tables must exist before this call, because selecting the
         ' first node raises AfterSelect, which runs LoadRules against them.
         dataLoad()
@@ -228,35 +227,35 @@ Partial Public Class NotificheRegole
         ' Clears the previous tag's rows and reopens the value column before the new rules are
         ' drawn.
         Griglia.ActiveSheet.ClearRange(0, 0, Griglia.ActiveSheet.RowCount, Griglia.ActiveSheet.ColumnCount, True)
-        Griglia.ActiveSheet.Columns(3).Locked = False
-        Griglia.ActiveSheet.Columns(3).ResetBackColor()
+        Griglia.ActiveSheet.Columns(ECol.RuleValue).Locked = False
+        Griglia.ActiveSheet.Columns(ECol.RuleValue).ResetBackColor()
         Try
             Dim ds As New DataSet
             If cu.readQuery("select * from tbl_eventrules where tagid='" & Replace(CStr(TreeView.SelectedNode.Tag), "'", "''") & "'", ds) > 0 Then
                 Dim i As Integer = 0
                 For Each r As DataRow In ds.Tables(0).Rows
                     If Not IsDBNull(r("ID")) Then
-                        Griglia.ActiveSheet.Cells(i, 0).Text = r("id")
+                        Griglia.ActiveSheet.Cells(i, ECol.RuleId).Text = r("id")
                     End If
                     If Not IsDBNull(r("ACTIONID")) Then
-                        Griglia.ActiveSheet.Cells(i, 1).Value = Integer.Parse(htAzioni(r("ACTIONID").ToString))
+                        Griglia.ActiveSheet.Cells(i, ECol.RuleAction).Value = Integer.Parse(htAzioni(r("ACTIONID").ToString))
                     End If
                     If Not IsDBNull(r("OPERATOR")) Then
                         ' htOperatori turns the stored operator ID into its combo index. An ID
                         ' missing from it makes the parse throw, and the catch below reports the
                         ' load error.
-                        Griglia.ActiveSheet.Cells(i, 2).Value = Integer.Parse(htOperatori(r("OPERATOR").ToString))
+                        Griglia.ActiveSheet.Cells(i, ECol.Ruleoperator).Value = Integer.Parse(htOperatori(r("OPERATOR").ToString))
                     End If
                     If IsAlarmReady Then
 
                         If Not IsDBNull(r("DESCRIPTION")) Then
-                            Griglia.ActiveSheet.Cells(i, 4).Value = r("DESCRIPTION").ToString
+                            Griglia.ActiveSheet.Cells(i, ECol.AlarmDescription).Value = r("DESCRIPTION").ToString
                         End If
                         ' A missing AUTOALRM shows as unchecked.
                         If Not IsDBNull(r("AUTOALRM")) Then
-                            Griglia.ActiveSheet.Cells(i, 5).Value = Integer.Parse(r("AUTOALRM"))
+                            Griglia.ActiveSheet.Cells(i, ECol.AlarmAuto).Value = Integer.Parse(r("AUTOALRM"))
                         Else
-                            Griglia.ActiveSheet.Cells(i, 5).Value = 0
+                            Griglia.ActiveSheet.Cells(i, ECol.AlarmAuto).Value = 0
                         End If
                     End If
 
@@ -265,7 +264,7 @@ Partial Public Class NotificheRegole
                     ModificaTipoValore(i)
                     AggiornaRigaPerTipoAzione(i)
                     If Not IsDBNull(r("OPERATORVALUE")) Then
-                        Griglia.ActiveSheet.Cells(i, 3).Text = r("OPERATORVALUE")
+                        Griglia.ActiveSheet.Cells(i, ECol.RuleValue).Text = r("OPERATORVALUE")
                     End If
                     i += 1
 
@@ -340,7 +339,7 @@ Partial Public Class NotificheRegole
         For y As Integer = 0 To Griglia.ActiveSheet.GetLastNonEmptyRow(NonEmptyItemFlag.Data)
 
 
-            If Griglia.ActiveSheet.Cells(y, 1).Text <> "" Then
+            If Griglia.ActiveSheet.Cells(y, ECol.RuleAction).Text <> "" Then
                 If IsAlarmReady Then
 
                     qry = "insert into tbl_eventrules (tagid,actionid,operator,operatorvalue, DESCRIPTION, AUTOALRM) values ("
@@ -348,20 +347,20 @@ Partial Public Class NotificheRegole
                     ' The action cell holds the combo index, not the action ID, so Rows(index)
                     ' must be the same dsazioni row the combo was filled from. For example, with
                     ' action IDs 5 and 7 loaded in that order, index 1 writes '7'.
-                    qry &= ",'" & dsazioni.Tables(0).Rows(Griglia.ActiveSheet.Cells(y, 1).Value)("ID") & "'"
-                    qry &= ",'" & dsoperatori.Tables(0).Rows(Griglia.ActiveSheet.Cells(y, 2).Value)("ID") & "'"
-                    qry &= ",'" & Replace(Griglia.ActiveSheet.Cells(y, 3).Text, "'", "''") & "'"
-                    qry &= ",'" & Replace(Griglia.ActiveSheet.Cells(y, 4).Text, "'", "''") & "'"
+                    qry &= ",'" & dsazioni.Tables(0).Rows(Griglia.ActiveSheet.Cells(y, ECol.RuleAction).Value)("ID") & "'"
+                    qry &= ",'" & dsoperatori.Tables(0).Rows(Griglia.ActiveSheet.Cells(y, ECol.Ruleoperator).Value)("ID") & "'"
+                    qry &= ",'" & Replace(Griglia.ActiveSheet.Cells(y, ECol.RuleValue).Text, "'", "''") & "'"
+                    qry &= ",'" & Replace(Griglia.ActiveSheet.Cells(y, ECol.AlarmDescription).Text, "'", "''") & "'"
                     ' The auto flag is stored as 1 or 0.
-                    qry &= "," & IIf(CBool(Griglia.ActiveSheet.Cells(y, 5).Value), 1, 0)
+                    qry &= "," & IIf(CBool(Griglia.ActiveSheet.Cells(y, ECol.AlarmAuto).Value), 1, 0)
                     qry &= ")"
 
                 Else
                     qry = "insert into tbl_eventrules (tagid,actionid,operator,operatorvalue) values ("
                     qry &= "'" & Replace(CStr(TreeView.SelectedNode.Tag), "'", "''") & "'"
-                    qry &= ",'" & dsazioni.Tables(0).Rows(Griglia.ActiveSheet.Cells(y, 1).Value)("ID") & "'"
-                    qry &= ",'" & dsoperatori.Tables(0).Rows(Griglia.ActiveSheet.Cells(y, 2).Value)("ID") & "'"
-                    qry &= ",'" & Replace(Griglia.ActiveSheet.Cells(y, 3).Text, "'", "''") & "'"
+                    qry &= ",'" & dsazioni.Tables(0).Rows(Griglia.ActiveSheet.Cells(y, ECol.RuleAction).Value)("ID") & "'"
+                    qry &= ",'" & dsoperatori.Tables(0).Rows(Griglia.ActiveSheet.Cells(y, ECol.Ruleoperator).Value)("ID") & "'"
+                    qry &= ",'" & Replace(Griglia.ActiveSheet.Cells(y, ECol.RuleValue).Text, "'", "''") & "'"
                     qry &= ")"
 
                 End If
@@ -608,7 +607,7 @@ Partial Public Class NotificheRegole
     Private Sub ModificaTipoValore(ByVal Riga As Integer)
 
         Try
-            Select Case Griglia.ActiveSheet.Cells(Riga, 2).Value
+            Select Case Griglia.ActiveSheet.Cells(Riga, ECol.Ruleoperator).Value
                 ' These cases are combo indexes, that is, the ninth and tenth rows of
                 ' tbl_rulesoperators by id, not operator IDs. Reordering that table changes which
                 ' operators get numeric input.
@@ -617,17 +616,17 @@ Partial Public Class NotificheRegole
                     num.DecimalPlaces = 0
                     num.MinimumValue = 1
                     num.MaximumValue = 99999999999999
-                    Griglia.ActiveSheet.Cells(Riga, 3).CellType = num
+                    Griglia.ActiveSheet.Cells(Riga, ECol.RuleValue).CellType = num
                 Case 9
                     Dim num2 As New FarPoint.Win.Spread.CellType.NumberCellType
                     num2.DecimalPlaces = 2
                     num2.MaximumValue = 100
                     num2.MinimumValue = 0.01
                     num2.Separator = ","
-                    Griglia.ActiveSheet.Cells(Riga, 3).CellType = num2
+                    Griglia.ActiveSheet.Cells(Riga, ECol.RuleValue).CellType = num2
                 Case Else
                     Dim str As New FarPoint.Win.Spread.CellType.GeneralCellType
-                    Griglia.ActiveSheet.Cells(Riga, 3).CellType = str
+                    Griglia.ActiveSheet.Cells(Riga, ECol.RuleValue).CellType = str
             End Select
             AggiornaRigaPerOperatore(Riga)
         Catch ex As Exception
@@ -644,12 +643,12 @@ Partial Public Class NotificheRegole
         End If
     End Sub
     Private Sub AggiornaRigaPerTipoAzione(ByVal Riga As Integer)
-        Dim idaction As String = dsazioni.Tables(0).Rows(Griglia.ActiveSheet.Cells(Riga, 1).Value)("ACTTYPE")
+        Dim idaction As String = dsazioni.Tables(0).Rows(Griglia.ActiveSheet.Cells(Riga, ECol.RuleAction).Value)("ACTTYPE")
         If idaction = "ALARM" Then
 
             ' Locked and the colour are both set per row.
             Griglia.ActiveSheet.Cells(Riga, ECol.AlarmAuto).Locked = False
-            Griglia.ActiveSheet.Cells(Riga, 5).BackColor = GridColorEnabled
+            Griglia.ActiveSheet.Cells(Riga, ECol.AlarmAuto).BackColor = GridColorEnabled
 
             Griglia.ActiveSheet.Cells(Riga, ECol.AlarmDescription).Locked = False
             Griglia.ActiveSheet.Cells(Riga, ECol.AlarmDescription).BackColor = GridColorEnabled
@@ -669,7 +668,7 @@ Partial Public Class NotificheRegole
 
     Private Sub AggiornaRigaPerOperatore(ByVal Riga As Integer)
 
-        Dim numval As Integer = dsoperatori.Tables(0).Rows(Griglia.ActiveSheet.Cells(Riga, 2).Value)("NUMVALUES")
+        Dim numval As Integer = dsoperatori.Tables(0).Rows(Griglia.ActiveSheet.Cells(Riga, ECol.Ruleoperator).Value)("NUMVALUES")
         ' An operator that takes no value gets its value cell locked, greyed and emptied.
         If numval > 0 Then
             Griglia.ActiveSheet.Cells(Riga, ECol.RuleValue).Locked = False
