@@ -89,23 +89,23 @@ Module GalteroMAP
 
         Try
             Using ctn As New FirebirdSql.Data.FirebirdClient.FbConnection(PathBase)
-            ctn.Open()
-            Dim dscamb As New Data.DataSet
-            cu.readQuery("select id,immagine from tbl_mappeambienti", dscamb)
-            For Each rowAmbiente As Data.DataRow In dscamb.Tables(0).Rows
-                If (Not (IsDBNull(rowAmbiente("immagine")))) Then
-                    Dim cmd As New FirebirdSql.Data.FirebirdClient.FbCommand("select immagine from Tbl_MappeAmbienti where id=@id")
-                    cmd.Parameters.AddWithValue("@id", CStr(rowAmbiente("id")))
-                    cmd.Connection = ctn
-                    Dim image_buffer() As Byte = DirectCast(cmd.ExecuteScalar(), Byte())
-                    Dim stream_image As New System.IO.MemoryStream()
-                    stream_image.Write(image_buffer, 0, image_buffer.Length)
+                ctn.Open()
+                Dim dscamb As New Data.DataSet
+                cu.readQuery("select id,immagine from tbl_mappeambienti", dscamb)
+                For Each rowAmbiente As Data.DataRow In dscamb.Tables(0).Rows
+                    If (Not (IsDBNull(rowAmbiente("immagine")))) Then
+                        Dim cmd As New FirebirdSql.Data.FirebirdClient.FbCommand("select immagine from Tbl_MappeAmbienti where id=@id")
+                        cmd.Parameters.AddWithValue("@id", CStr(rowAmbiente("id")))
+                        cmd.Connection = ctn
+                        Dim image_buffer() As Byte = DirectCast(cmd.ExecuteScalar(), Byte())
+                        Dim stream_image As New System.IO.MemoryStream()
+                        stream_image.Write(image_buffer, 0, image_buffer.Length)
 
-                    Dim imm As Image = Image.FromStream(stream_image, True)
-                    progetto.SetImage(imm, rowAmbiente("id"), False)
-                End If
-            Next
-            ctn.Close()
+                        Dim imm As Image = Image.FromStream(stream_image, True)
+                        progetto.SetImage(imm, rowAmbiente("id"), False)
+                    End If
+                Next
+                ctn.Close()
             End Using
         Catch ex As Exception
             MsgBox(dd("ID_MSGIMED029") & " " & ex.Message, MsgBoxStyle.Critical)
@@ -114,21 +114,21 @@ Module GalteroMAP
         'Prelevo l'immagine dalla prima mappa
         Try
             Using ctn As New FirebirdSql.Data.FirebirdClient.FbConnection(PathBase)
-            ctn.Open()
-            Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand
-            Dim act_ds As System.Data.DataSet = New Data.DataSet
-            cmd = New FirebirdSql.Data.FirebirdClient.FbCommand("select COALESCE(immaginesfondo,'') from Tbl_Mappe where id='1'")
-            cmd.Connection = ctn
-            Dim buffer() As Byte = DirectCast(cmd.ExecuteScalar(), Byte())
-            If Not (IsNothing(buffer)) Then
-                If (buffer.GetLength(0) > 0) Then
-                    Dim stream As New System.IO.MemoryStream()
-                    stream.Write(buffer, 0, buffer.Length)
-                    Dim sfondoImmagine As Image = Image.FromStream(stream, True)
-                    progetto.ImmagineSfondo = sfondoImmagine
+                ctn.Open()
+                Dim cmd As FirebirdSql.Data.FirebirdClient.FbCommand
+                Dim act_ds As System.Data.DataSet = New Data.DataSet
+                cmd = New FirebirdSql.Data.FirebirdClient.FbCommand("select COALESCE(immaginesfondo,'') from Tbl_Mappe where id='1'")
+                cmd.Connection = ctn
+                Dim buffer() As Byte = DirectCast(cmd.ExecuteScalar(), Byte())
+                If Not (IsNothing(buffer)) Then
+                    If (buffer.GetLength(0) > 0) Then
+                        Dim stream As New System.IO.MemoryStream()
+                        stream.Write(buffer, 0, buffer.Length)
+                        Dim sfondoImmagine As Image = Image.FromStream(stream, True)
+                        progetto.ImmagineSfondo = sfondoImmagine
+                    End If
                 End If
-            End If
-            ctn.Close()
+                ctn.Close()
             End Using
         Catch ex As Exception
             MsgBox(dd("ID_MSGIMED030") & " " & ex.Message, MsgBoxStyle.Critical)
