@@ -45,7 +45,7 @@ Partial Public Class Parametri
             cu.execQuery(qSelect)
 
             Dim img() As Byte
-            Using imgCopy As System.Drawing.Image = CType(Me.imgMapLogo.Image.Clone, System.Drawing.Image)
+            Using imgCopy As System.Drawing.Image = Me.imgMapLogo.Image.Clone
                 img = ImageToByte(imgCopy)
             End Using
             ' A direct connection uses a named Firebird parameter. Otherwise the bytes go through
@@ -111,7 +111,7 @@ Partial Public Class Parametri
 
 
                 Dim img() As Byte
-                Using imgCopy As System.Drawing.Image = CType(Me.imgLogoII.Image.Clone, System.Drawing.Image)
+                Using imgCopy As System.Drawing.Image = Me.imgLogoII.Image.Clone
                     img = ImageToByte(imgCopy)
                 End Using
 

@@ -97,7 +97,7 @@ Public Class Stile
         End Using
         Dim vecchiaImmagine As Image = stripMenu.BackgroundImage
         stripMenu.BackgroundImage = currentImage
-        If vecchiaImmagine IsNot Nothing AndAlso vecchiaImmagine IsNot currentImage Then vecchiaImmagine.Dispose()
+        If vecchiaImmagine IsNot Nothing Then vecchiaImmagine.Dispose()
         ' The new bitmap is not released, because it stays in use as BackgroundImage.
         X.Dispose()
     End Sub
