@@ -1316,6 +1316,7 @@ Public Class Ambienti
 
         'cancella dalla tabella i punti cancellati componendo apposita istruzione sql
         'prendendo in considerazione le righe cancellate
+        Globale.Db.BeginTransaction()
         If righedaeliminare.Count > 0 Then
             TagX = "DELETE FROM tbl_menu WHERE " & "IDAmbiente not in ('" & String.Join("','", CType(righedaeliminare.ToArray(GetType(String)), String())) & "')"
             Globale.Db.execQuery(TagX)
@@ -1384,10 +1385,12 @@ Public Class Ambienti
             Next
 
         Catch ex As Exception
+            Globale.Db.RollbackTransaction()
             Globale.WaitError(TestoErrore & ex.Message)
+            Return False
         End Try
 
-
+        Globale.Db.CommitTransaction()
         Return True
     End Function
 

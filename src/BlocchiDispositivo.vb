@@ -113,7 +113,8 @@ Public Class BlocchiDispositivo
         'prima controllo che tutti i campi siano a posto 
         If Not ControllaCampi() Then Exit Sub
         ' Every stored block of the device is deleted first and the sheet is then written back in
-        ' full, so the table ends up holding only what the grid shows.
+        ' full, so the table ends up holding only what the grid shows. A failing row rolls it all back.
+        mdlPrincipale.cu.BeginTransaction()
         mdlPrincipale.cu.execQuery("delete from tbl_devblocks where iddevice='" & Replace(Me.Deviceid, "'", "''") & "'")
         Dim r As Integer
         Dim Query As String
@@ -134,10 +135,13 @@ Public Class BlocchiDispositivo
                 Query &= ")"
                 mdlPrincipale.cu.execQuery(Query)
             Catch ex As Exception
+                mdlPrincipale.cu.RollbackTransaction()
                 MsgBox(dd("ID_MSGBLD0003", ex.Message))
+                Exit Sub
             End Try
 continua:
         Next
+        mdlPrincipale.cu.CommitTransaction()
         MsgBox(dd("ID_MSGBLD0004"))
         DatiModificati = False
     End Sub

@@ -201,6 +201,8 @@ Public Class FrmVlpWizard
     ''' only after both report NoError. The first error shows its message and stops.
     ''' </summary>
     Private Sub ElaboraModuli()
+        insUpdRows = New List(Of String)
+        grigliaDatiPreview.DataSource = Nothing
         Try
             vlp = New ImportSchemaVlp(fileShema, fileVlb)
             vlp.CaricaSchemaPerVLP()

@@ -42,6 +42,7 @@ Module GalteroMAP
         myreader.Close()
 
         FormatConverter = New BinaryFormatter
+        FormatConverter.Binder = New ProgettoBinder
         str.Seek(0, IO.SeekOrigin.Begin)
         If str.Length > 0 Then
             Try
@@ -135,6 +136,21 @@ Module GalteroMAP
         End Try
     End Sub
 
-
+    ''' <summary>
+    ''' Lets the stored project bring back only the types a map project is made of; any other type
+    ''' stops the reading with an error.
+    ''' </summary>
+    Private Class ProgettoBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim t As Type = Type.GetType(typeName & ", " & assemblyName)
+            Dim el As Type = If(t IsNot Nothing AndAlso t.IsArray, t.GetElementType(), t)
+            If el Is Nothing OrElse Not (el.Assembly Is GetType(ProgettoGalteroMap).Assembly OrElse el.IsPrimitive OrElse el.IsEnum OrElse _
+                el Is GetType(String) OrElse el Is GetType(Object) OrElse el Is GetType(Version) OrElse el Is GetType(ArrayList) OrElse el Is GetType(DataTable) OrElse el Is GetType(Bitmap)) Then
+                Throw New System.Runtime.Serialization.SerializationException(typeName)
+            End If
+            Return t
+        End Function
+    End Class
 
 End Module

@@ -29,8 +29,8 @@ Public Class ImportComelit
     End Class
 
     ''' <summary>
-    ''' The list lives as long as the form, so IDs recorded by an earlier import in the same window
-    ''' still count as existing.
+    ''' The list is renewed at each import, so IDs recorded by an earlier import in the same window
+    ''' don't count as existing.
     ''' </summary>
     Private IDProv As New DBETagID
     ''' <summary>
@@ -254,6 +254,7 @@ Public Class ImportComelit
                 ' The Access file is opened before any tag is deleted, so a file that cannot be
                 ' opened aborts the import with the old tags intact.
                 conn.Open()
+                IDProv = New DBETagID
 
                 Dim ds As DataSet
                 Dim da As OleDbDataAdapter

@@ -46,7 +46,7 @@ Partial Public Class MainForm
     Public Function ConvertiSeData(ADate As String) As String
 
         ' Match Informix Date type
-        Dim sInformixFormat As String = "(\d{4}-\d{2}-\d{2})(T)(\d{2}:\d{2}:\d{2})(.\d{0,3}){0,1}([\+-])(\d{2}:\d{2})"
+        Dim sInformixFormat As String = "(\d{4}-\d{2}-\d{2})(T)(\d{2}:\d{2}:\d{2})(.\d*){0,1}([\+-])(\d{2}:\d{2})"
         Dim InformixMatch As New System.Text.RegularExpressions.Regex(sInformixFormat)
         Dim ReturnDate As String = ADate
         Dim Matched As System.Text.RegularExpressions.Match = InformixMatch.Match(ADate)

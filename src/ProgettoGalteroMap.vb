@@ -386,6 +386,7 @@ Public Class ProgettoGalteroMap
                         objImmagine = New Immagini
                         objImmagine.image = imgTemp
                         objImmagine.idambiente = idambiente
+                        objImmagine.FlgImmagineModificata = CType(ListaImmagini(j), Immagini).FlgImmagineModificata
                         ListaImmagini.RemoveAt(j)
                         If Su Then
                             ListaImmagini.Insert(Math.Max(j - 1, 0), objImmagine)

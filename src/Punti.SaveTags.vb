@@ -168,6 +168,7 @@ Partial Public Class Punti
                                 sqlValori &= ",'0'"
                             Case Else
                                 sqlValori &= ",'0'"
+                                sqlValori &= ",'0'"
                                 sqlValori &= ",'" & SqlText(Griglia.ActiveSheet.Cells(rowLine, 21).Text) & "'"
                         End Select
                     Case 4, 12

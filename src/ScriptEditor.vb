@@ -119,6 +119,9 @@ Public Class ScriptEditor
                 ' deleted. This way no tag is left pointing at a removed id.
                 cu.execQuery("update tbl_tags set ScriptToExecute=-1 where ScriptToExecute='" & ds.Tables(0).Rows(cmbScript.SelectedIndex)("idscript") & "'")
                 cu.execQuery("delete from tbl_scripts where idscript='" & ds.Tables(0).Rows(cmbScript.SelectedIndex)("idscript") & "'")
+                ' Edits of the deleted script are dropped, so the reload asks nothing about them.
+                ScriptText = Scintilla.Text
+                checkvalue = chkEsegui.CheckState
                 MsgBox(CDBText("ID_MSGSCE0003"))
                 LoadData()
             Catch ex As Exception

@@ -79,7 +79,8 @@ Public Class VideoInputBox
 
         ' Valore's shape selects the type. Nothing means image. "tipo=galileo" means network
         ' camera. Otherwise the number of ";" parts decides: 1 is an image file, 2 is
-        ' "IDOMDVR;<id>", and more is a device string whose first part is its id.
+        ' "IDOMDVR;<id>" (looked up as a device string when no recorder is listed), and more is a
+        ' device string whose first part is its id.
         If Valore Is Nothing Then
             Valore = ""
             cmbTipo.SelectedItem = GetMessage("ID_MSGMYB0005")
@@ -90,7 +91,7 @@ Public Class VideoInputBox
             ar = Split(Valore, ";")
             If ar.Length = 1 Then
                 cmbTipo.SelectedItem = GetMessage("ID_MSGMYB0005")
-            ElseIf ar.Length = 2 Then
+            ElseIf ar.Length = 2 AndAlso cmbTipo.Items.Contains(DvrDesc) Then
                 cmbTipo.SelectedItem = DvrDesc
             Else
                 Dim found As Boolean = False

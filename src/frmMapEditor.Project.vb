@@ -74,7 +74,7 @@ Partial Public Class frmMapEditor
                         Case Else
                             ' conto is the position in TabellaAmbienti, and ApriProgetto reads
                             ' rooms back ordered by this column.
-                            strSQLCustom = "update tbl_mappeambienti set descrizione='" & r("descrizione").ToString.Replace("'", "''") & "',idtelecamera='',ordine='" & conto.ToString() & "' where id='" & r("id") & "'"
+                            strSQLCustom = "update tbl_mappeambienti set descrizione='" & r("descrizione").ToString.Replace("'", "''") & "',idtelecamera='" & r("IDTelecamera").ToString().Replace("'", "''") & "',ordine='" & conto.ToString() & "' where id='" & r("id") & "'"
                     End Select
                     cu.execQuery(strSQLCustom)
 

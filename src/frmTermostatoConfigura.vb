@@ -720,7 +720,7 @@ Public Class frmTermostatoConfigura
         Dim DropPosition As Point = sender.PointToClient(Cursor.Position)
         SelectedDropNode = sender.GetNodeAt(DropPosition)
 
-        If Not SelectedDropNode Is Nothing Then
+        If Not SelectedDropNode Is Nothing AndAlso Not SelectedDropNode.Parent Is Nothing Then
             'The cursor is located on an existing node
             e.Effect = DragDropEffects.Move
         End If

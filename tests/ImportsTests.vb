@@ -180,6 +180,19 @@ Public Class ImportsTests
         Assert.Equal("0", Valore("SELECT COUNT(*) FROM TBL_TAGS"))
     End Sub
 
+    <Fact>
+    Public Sub IPerBusProgettoIlleggibileAlRitornoNonEsegueIlVecchioElenco()
+        Dispositivo("DEVIPB", "DRV1", 33)
+        Scrivi(Path.Combine(Application.StartupPath, "schemi"), "IPerSetDBSchema.xml", SchemaVlp)
+        WizardIPerBus(Sub(f)
+                          f.btPrev.PerformClick()
+                          Scrivi("", "impianto.vlp", "<project>")
+                          f.btNext.PerformClick()
+                          f.btFinish.PerformClick()
+                      End Sub)
+        Assert.Equal("0", Valore("SELECT COUNT(*) FROM TBL_TAGS"))
+    End Sub
+
     ' ---- Inim ----
 
     <Fact>

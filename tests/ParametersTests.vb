@@ -379,6 +379,21 @@ Public Class ParametersTests
     End Sub
 
     <Fact>
+    Public Sub ScriptEditor_EliminaConModificheNonToccaGliAltri()
+        Svuota("TBL_TAGS", "TBL_SCRIPTS")
+        Script(1, "Alba", "alba()")
+        Script(2, "Pompa", "p()")
+        Script(3, "Tramonto", "tramonto()")
+        SuFinestra(Sub()
+                       Dim f = Apri(New ScriptEditor)
+                       f.cmbScript.SelectedIndex = 1
+                       f.Scintilla.Text = "cambiato()"
+                       Premi(f.ToolBar, "ELIMINA")
+                   End Sub, DialogResult.Yes)
+        Assert.Equal("alba()|tramonto()", Valore("SELECT LIST(SCRIPTCODE, '|') FROM (SELECT SCRIPTCODE FROM TBL_SCRIPTS ORDER BY IDSCRIPT)"))
+    End Sub
+
+    <Fact>
     Public Sub ScriptEditor_AnnullaRipristinaIlTesto()
         Svuota("TBL_SCRIPTS")
         Script(1, "Alba", "alba()")

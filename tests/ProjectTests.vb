@@ -59,6 +59,7 @@ Public Class ProjectTests
         cmd.CommandText = "INSERT INTO TBL_FIXEDIMAGES (ID, IMMAGINE) VALUES ('ImgLogo', @b)"
         cmd.Parameters.AddWithValue("@b", New Byte() {1, 2, 3, 0, 255})
         cmd.ExecuteNonQuery()
+        Dim data As String = Nothing
         SuFinestra(Sub()
                        Dim f = StartTests.Principale()
                        f.ImpostazioniToolStripMenuItem.PerformClick()
@@ -66,7 +67,10 @@ Public Class ProjectTests
                        Esegui("DELETE FROM TBL_DRIVERDESC")
                        Esegui("DELETE FROM TBL_FIXEDIMAGES")
                        f.ImportDBFromFile(file)
+                       ' A timestamp given as text, with the seven fraction digits .NET writes.
+                       data = f.ConvertiSeData("2024-01-02T10:11:12.1234567+01:00")
                    End Sub, DialogResult.Yes, dialoghi:=StartTests.Connessione())
+        Assert.Equal("'2024-01-02 10:11:12'", data)
         Dim d = Leggi("SELECT PROCESSNAME, PORT, NOTE FROM TBL_DRIVERDESC WHERE ID = 'D1'")
         Assert.Equal("l'uno", d.Rows(0)("PROCESSNAME"))
         Assert.Equal(9000, d.Rows(0)("PORT"))

@@ -217,6 +217,29 @@ Public Class RoomsTests
     End Sub
 
     <Fact>
+    Public Sub Ambienti_SalvataggioFallito_NonToccaIlDatabase()
+        Prepara()
+        NuovoAmbiente(5, "Sala", 1, 4)
+        NuovoControllo(5, "Tapparella", 1, 10, 10, "S:A;G:B;T:0;")
+        Dim modificati As Boolean = False
+        SuFinestra(Sub()
+                       Dim f = Apri()
+                       ' Longer than the column: the room's insert fails.
+                       Dim g = Griglia(f, "GAmbienti")
+                       g.CurrentCell = g.Rows(0).Cells(A_NOME)
+                       g.BeginEdit(True)
+                       g.EditingControl.Text = New String("x"c, 300)
+                       g.EndEdit()
+                       g.CurrentCell = g.Rows(0).Cells(A_SCEN)
+                       Salva(f)
+                       modificati = CBool(f.GetType().GetField("DatiModificati", NP).GetValue(f))
+                   End Sub)
+        Assert.True(modificati)
+        Assert.Equal("Sala", Leggi("SELECT DESCRIZIONE FROM TBL_MENU WHERE IDAMBIENTE = 5").Rows(0)(0))
+        Assert.Equal(1, Leggi("SELECT * FROM TBL_LISTACONTROLLI WHERE IDAMBIENTE = 5").Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub Ambienti_NomiInCinqueLingue()
         Prepara()
         Modulo.UseMultiLangControls = True
@@ -479,6 +502,18 @@ Public Class RoomsTests
     End Sub
 
     <Fact>
+    Public Sub Dialogo_Telecamera_RegistratoreSenzaDispositivi()
+        Prepara()
+        Dim letto As String = Nothing
+        Dim r = PulsanteTag(8, 11, "IDOMDVR;DVR1", Function(d)
+                                                      letto = Cmb(d, "cmbTipo").Text
+                                                      Return DialogResult.Cancel
+                                                  End Function, P_TAG)
+        Assert.Equal(Modulo.GetMessage("ID_MSGMYB0005"), letto)
+        Assert.Equal("IDOMDVR;DVR1", r)
+    End Sub
+
+    <Fact>
     Public Sub Dialogo_Telecamera_SenzaLicenzaSolaLettura()
         Prepara()
         Modulo.LicUseWebcam = 0
@@ -644,6 +679,27 @@ Public Class RoomsTests
         ' Saved, the composer closes without asking about unsaved changes.
         Assert.Empty(Messaggi)
         Assert.Empty(grezzi)
+    End Sub
+
+    <Fact>
+    Public Sub Dialogo_TermostatoGenerico_LaRadiceNonAccettaIlTrascinamento()
+        Prepara()
+        Dim effetto As DragDropEffects
+        PulsanteTag(2, 78, "", Function(d)
+                                   Aggiungi(d, "AI")
+                                   Aggiungi(d, "SP")
+                                   Return Dopo(d, Sub()
+                                                     ' An element dragged over the root, which has no place among the elements.
+                                                     Dim tc = CType(Ctl(d, "tvControlli"), TreeView)
+                                                     Dim radice = tc.Nodes(0).Bounds
+                                                     Cursor.Position = tc.PointToScreen(New Point(radice.X + 2, radice.Y + radice.Height \ 2))
+                                                     Dim e As New DragEventArgs(New DataObject(tc.Nodes(0).Nodes(0)), 0, Cursor.Position.X, Cursor.Position.Y, DragDropEffects.Move, DragDropEffects.Move)
+                                                     d.GetType().GetMethod("tvControlli_DragOver", NP).Invoke(d, {tc, e})
+                                                     effetto = e.Effect
+                                                     d.DialogResult = DialogResult.Cancel
+                                                 End Sub)
+                               End Function, risposta:=DialogResult.Yes)
+        Assert.Equal(DragDropEffects.None, effetto)
     End Sub
 
     <Fact>

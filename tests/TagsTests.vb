@@ -363,6 +363,17 @@ Public Class TagsTests
     End Sub
 
     <Fact>
+    Public Sub PuntiTermoConTipoFuoriElencoSalva()
+        Impianto(37, "T1:KNX:1:4")
+        Su(Sub()
+                       Dim f = ApriPunti()
+                       Cella(f, 0, 1).Text = "Tag nuovo"
+                       Premi(f.ToolBar, 1)
+                   End Sub)
+        Assert.Equal("Tag nuovo|4", Valore("SELECT DESCRIPTION || '|' || SLAVEID FROM TBL_TAGS"))
+    End Sub
+
+    <Fact>
     Public Sub PuntiLoRaSalvaIlNodoSorgente()
         Impianto(47, "T1:DI:1:1")
         Su(Sub()
@@ -455,6 +466,21 @@ Public Class TagsTests
                        Premi(f.ToolBar, 2)
                        Premi(f.ToolBar, 1)
                    End Sub, DialogResult.Yes)
+        Assert.Equal("DI100", Valore("SELECT LIST(TAGTYPE || ADDRESS) FROM TBL_DEVBLOCKS"))
+    End Sub
+
+    <Fact>
+    Public Sub BlocchiRigaRifiutataNonPerdeIBlocchiSalvati()
+        Impianto(1)
+        Esegui("INSERT INTO TBL_DEVBLOCKS (IDDEVICE, SLAVEID, TAGTYPE, ADDRESS, BLOCKSIZE) VALUES ('DEV1', '1', 'DI', 100, 10)")
+        Su(Sub()
+                       Dim f As New BlocchiDispositivo("DEV1", "Quadro")
+                       f.Show()
+                       ' A slave id longer than its column: the row's insert fails.
+                       Blocchi(f, {New String("1"c, 30), "DI", "100", "10"})
+                       Premi(f.ToolBar, 1)
+                   End Sub)
+        Assert.DoesNotContain(Traduci("ID_MSGBLD0004"), Messaggi)
         Assert.Equal("DI100", Valore("SELECT LIST(TAGTYPE || ADDRESS) FROM TBL_DEVBLOCKS"))
     End Sub
 
