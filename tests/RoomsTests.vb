@@ -224,13 +224,13 @@ Public Class RoomsTests
         Dim modificati As Boolean = False
         SuFinestra(Sub()
                        Dim f = Apri()
-                       ' Longer than the column: the room's insert fails.
+                       ' Not a number: the room's insert fails.
                        Dim g = Griglia(f, "GAmbienti")
-                       g.CurrentCell = g.Rows(0).Cells(A_NOME)
+                       g.CurrentCell = g.Rows(0).Cells(5)
                        g.BeginEdit(True)
-                       g.EditingControl.Text = New String("x"c, 300)
+                       g.EditingControl.Text = "1a"
                        g.EndEdit()
-                       g.CurrentCell = g.Rows(0).Cells(A_SCEN)
+                       g.CurrentCell = g.Rows(0).Cells(A_NOME)
                        Salva(f)
                        modificati = CBool(f.GetType().GetField("DatiModificati", NP).GetValue(f))
                    End Sub)

@@ -476,8 +476,8 @@ Public Class TagsTests
         Su(Sub()
                        Dim f As New BlocchiDispositivo("DEV1", "Quadro")
                        f.Show()
-                       ' A slave id longer than its column: the row's insert fails.
-                       Blocchi(f, {New String("1"c, 30), "DI", "100", "10"})
+                       ' An address past the column's range: the row's insert fails.
+                       Blocchi(f, {"1", "DI", "3000000000", "10"})
                        Premi(f.ToolBar, 1)
                    End Sub)
         Assert.DoesNotContain(Traduci("ID_MSGBLD0004"), Messaggi)
