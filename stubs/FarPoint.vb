@@ -617,7 +617,9 @@ Namespace FarPoint.Win.Spread
         ' ---- values between grid and sheet ----
 
         Private Sub grid_CellValueNeeded(sender As Object, e As DataGridViewCellValueEventArgs) Handles grid.CellValueNeeded
-            If sheet Is Nothing Then Return
+            ' Until the pending rebuild, the grid's cells may not have the sheet's types (an image cell
+            ' would get a text): they show nothing meanwhile.
+            If sheet Is Nothing OrElse structureDirty Then Return
             Dim t = sheet.TypeAt(e.RowIndex, e.ColumnIndex)
             Select Case SheetView.KindOf(t)
                 Case CellKind.Combo
