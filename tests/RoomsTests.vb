@@ -10,7 +10,7 @@ Imports FarPoint.Win.Spread.CellType
 Public Class RoomsTests
     Private Const NP As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
     ' GAmbienti / GDettaglio columns
-    Private Const A_TIPO = 1, A_NOME = 3, A_ML = 4, A_SCEN = 7, A_NOWEB = 8
+    Private Const A_TIPO = 1, A_NOME = 3, A_ML = 4, A_POS = 5, A_SCEN = 7, A_NOWEB = 8
     Private Const P_CTRL = 2, P_NOME = 3, P_CMD = 6, P_TAG = 7, P_BTN = 8, P_ELENCO = 10, P_SCEN = 13
 
     Private Shared Sub Prepara()
@@ -226,7 +226,7 @@ Public Class RoomsTests
                        Dim f = Apri()
                        ' Not a number: the room's insert fails.
                        Dim g = Griglia(f, "GAmbienti")
-                       g.CurrentCell = g.Rows(0).Cells(5)
+                       g.CurrentCell = g.Rows(0).Cells(A_POS)
                        g.BeginEdit(True)
                        g.EditingControl.Text = "1a"
                        g.EndEdit()
