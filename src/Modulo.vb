@@ -940,8 +940,8 @@ Module Modulo
         End If
 
         ' Major and minor parts must match exactly; the database's third part may be equal or
-        ' greater. Parts are compared as strings, so "5" >= "3" passes but "10" >= "9" fails.
-        If Not (PartiDB(0) = PartiApp(0) And PartiDB(1) = PartiApp(1) And PartiDB(2) >= PartiApp(2)) Then
+        ' greater. The third parts are compared as numbers, so "10" >= "9" passes.
+        If Not (PartiDB(0) = PartiApp(0) And PartiDB(1) = PartiApp(1) And Val(PartiDB(2)) >= Val(PartiApp(2))) Then
             Return Traduci("ID_MSGMD10008", VersioneDB, My.Settings.DBVersion)
         End If
 

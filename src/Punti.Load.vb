@@ -14,16 +14,19 @@ Partial Public Class Punti
         Dim ii As Integer
         Dim nodente As Integer = 0
         Dim nodemod As Integer = 0
+        Dim fattore As Integer = 10
 
         If Not (Address Is Nothing) And IsNumeric(Address) Then
 
             If Address.Length = 4 Then
                 nodemod = Integer.Parse(Address.Substring(0, 2))
                 nodente = Integer.Parse(Address.Substring(2, 2))
+                fattore = 100
             ElseIf Address.Length = 3 Then
 
                 nodemod = Integer.Parse(Address) \ 100
                 nodente = Integer.Parse(Address) Mod 100
+                fattore = 100
             Else
                 nodemod = Integer.Parse(Address) \ 10
                 nodente = Integer.Parse(Address) Mod 10
@@ -118,7 +121,7 @@ Partial Public Class Punti
         If ColumnGroup = "BTENER" Then
             Griglia.ActiveSheet.Cells(riga, 2).Text = Address
         Else
-            Griglia.ActiveSheet.Cells(riga, 2).Text = (10 * nodemod + nodente)
+            Griglia.ActiveSheet.Cells(riga, 2).Text = (fattore * nodemod + nodente)
         End If
 
     End Sub

@@ -164,9 +164,15 @@ Public Class ScriptEditor
 
     ''' <summary>
     ''' The list is cleared and made editable so a new name can be typed. FlagNuovo blocks closing
-    ''' and save prompts until the insert is saved or undone.
+    ''' and save prompts until the insert is saved or undone. Unsaved edits of the script shown are
+    ''' offered for saving first, as on a selection change.
     ''' </summary>
     Private Sub Nuovo()
+        If ds.Tables(0).Rows.Count > 0 And (ScriptText <> Scintilla.Text Or checkvalue <> chkEsegui.CheckState) Then
+            If MsgBox("Salvare le modifiche ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                SalvaScript(ComboSelectedIndex)
+            End If
+        End If
         FlagNuovo = True
         cmbScript.DropDownStyle = ComboBoxStyle.DropDown
         cmbScript.Items.Clear()

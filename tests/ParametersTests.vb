@@ -394,6 +394,19 @@ Public Class ParametersTests
     End Sub
 
     <Fact>
+    Public Sub ScriptEditor_NuovoConModificheChiedeDiSalvare()
+        Svuota("TBL_TAGS", "TBL_SCRIPTS")
+        Script(1, "Alba", "alba()")
+        SuFinestra(Sub()
+                       Dim f = Apri(New ScriptEditor)
+                       f.Scintilla.Text = "alba(5)"
+                       Premi(f.ToolBar, "NUOVO")
+                       Premi(f.ToolBar, "ANNULLA")
+                   End Sub, DialogResult.Yes)
+        Assert.Equal("alba(5)", Valore("SELECT SCRIPTCODE FROM TBL_SCRIPTS"))
+    End Sub
+
+    <Fact>
     Public Sub ScriptEditor_AnnullaRipristinaIlTesto()
         Svuota("TBL_SCRIPTS")
         Script(1, "Alba", "alba()")

@@ -56,6 +56,26 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub ConnectComparesTheDatabasePatchAsANumber()
+        Try
+            SuFinestra(Sub()
+                           Dim f = Principale()
+                           For Each versione In {"1.0.10", "1.0.8"}
+                               Esegui("UPDATE TBL_PARAMETERS SET VAL = '" & versione & "' WHERE PAR = 'DBVersion'")
+                               ' The connect reloads the settings, so the version is set before each.
+                               Global.ZenleLin.My.MySettings.Default("DBVersion") = "1.0.9"
+                               f.ImpostazioniToolStripMenuItem.PerformClick()
+                               f.DisconnettiToolStripMenuItem.PerformClick()
+                           Next
+                       End Sub, dialoghi:=Connessione())
+        Finally
+            Global.ZenleLin.My.MySettings.Default("DBVersion") = "1.0.0"
+        End Try
+        Assert.DoesNotContain(Traduci("ID_MSGMD10008", "1.0.10", "1.0.9"), Messaggi)
+        Assert.Contains(Traduci("ID_MSGMD10008", "1.0.8", "1.0.9"), Messaggi)
+    End Sub
+
+    <Fact>
     Public Sub ConnectWithWrongPasswordShowsErrorAndStaysDisconnected()
         SuFinestra(Sub()
                        Dim f = Principale()

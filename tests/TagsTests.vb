@@ -374,6 +374,18 @@ Public Class TagsTests
     End Sub
 
     <Fact>
+    Public Sub PuntiBTicinoCambioTipoTieneLIndirizzoDiQuattroCifre()
+        Impianto(8, "L1:BTLUCI:1203:1")
+        Su(Sub()
+                       Dim f = ApriPunti()
+                       Cella(f, 0, 3).Text = "BTLUCID"
+                       Evento(f, "Griglia_ComboCloseUp", 0, 3)
+                       Premi(f.ToolBar, 1)
+                   End Sub)
+        Assert.Equal("BTLUCID|1203", Valore("SELECT TYPE || '|' || ADDRESS FROM TBL_TAGS"))
+    End Sub
+
+    <Fact>
     Public Sub PuntiLoRaSalvaIlNodoSorgente()
         Impianto(47, "T1:DI:1:1")
         Su(Sub()
