@@ -395,7 +395,7 @@ Public Class ParametersTests
 
     <Fact>
     Public Sub ScriptEditor_NuovoConModificheChiedeDiSalvare()
-        Svuota("TBL_TAGS", "TBL_SCRIPTS")
+        Svuota("TBL_SCRIPTS")
         Script(1, "Alba", "alba()")
         SuFinestra(Sub()
                        Dim f = Apri(New ScriptEditor)
